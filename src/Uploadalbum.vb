@@ -41,6 +41,17 @@ Partial Public Class uploadalbum
 
     Private WithEvents tmr As System.Windows.Forms.Timer
     Private WithEvents sftp As Tamir.SharpSsh.Sftp
+    Dim conn As New MySqlConnection
+    Dim constr As String = "server=" & My.Settings.host & ";uid=DB_USER;pwd=DB_PASSWORD;database=concerts_db"
+
+    ''' <summary>
+    ''' The krithi list that waitform keeps in the db folder, one "refno-composer-ragam-kriti" a line.
+    ''' </summary>
+    Private ReadOnly Property kritilist As String()
+        Get
+            Return IO.File.ReadAllLines(waitform.listfile("kritilist"))
+        End Get
+    End Property
 
     ''' <summary>
     ''' End stops the whole process. The browser form is only hidden, so it would otherwise keep the

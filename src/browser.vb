@@ -2,8 +2,7 @@ Imports System.Data.OleDb
 Imports MySql.Data.MySqlClient
 Imports MySql.Data
 Imports System.Text.RegularExpressions
-Imports SFTPPro
-Imports SFTPPro.SFTPServer
+Imports Tamir.SharpSsh
 
 Public Class browser
 
@@ -304,7 +303,7 @@ Public Class browser
                     ' This is also reached after an SftpException is caught, so the database rows
                     ' are still deleted when listing or removing files fails.
                     bg.ReportProgress(50)
-                Catch ex As SFTPPro.SFTPServer.jsch.JSchException
+                Catch ex As Tamir.SharpSsh.jsch.JSchException
                     MsgBox("Unable to delete the files/folder!" & Chr(13) & "Please try again later or contact server administrator" & Chr(13) & ex.Message, MsgBoxStyle.Critical)
                     Exit Sub
                 End Try

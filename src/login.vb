@@ -7,7 +7,7 @@ Public Class login
     Dim err As Boolean = False
     Dim errtext As String
     Dim host As String = My.Settings.host
-    Dim constr As String = "server=" & My.Settings.host & ";uid=uploader_app;pwd=YOUR_DB_PASSWORD;database=drabeza_concerts"
+    Dim constr As String = "server=" & My.Settings.host & ";uid=DB_USER;pwd=DB_PASSWORD;database=concerts_db"
     Dim reader As MySqlDataReader
 
     Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK.Click
@@ -20,6 +20,7 @@ Public Class login
 
     Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel.Click
         bg.CancelAsync()
+        err = True
         Label1.Visible = False
         ProgressBar1.Style = ProgressBarStyle.Blocks
         enablecontrols(True)
