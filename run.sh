@@ -4,7 +4,8 @@
 #   ./run.sh test    the same services, then builds and runs the tests under Xvfb
 set -euo pipefail
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
+# Backslash paths as the code writes them, and the ordinal sort that puts the lists' "-" entries first.
+export MONO_IOMAP=all MONO_DISABLE_MANAGED_COLLATION=yes
 CONSTR="server=127.0.0.1;uid=DB_USER;pwd=DB_PASSWORD;database=concerts_db"
 LISTS="http://127.0.0.1:8085/member/"
 

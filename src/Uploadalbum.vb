@@ -39,7 +39,7 @@ Partial Public Class uploadalbum
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
 
-    Private WithEvents tmr As System.Windows.Forms.Timer
+    Private WithEvents tmr As New System.Windows.Forms.Timer
     Private WithEvents sftp As Tamir.SharpSsh.Sftp
     Dim conn As New MySqlConnection
     Dim constr As String = "server=" & My.Settings.host & ";uid=DB_USER;pwd=DB_PASSWORD;database=concerts_db"
@@ -71,6 +71,8 @@ Partial Public Class uploadalbum
 
         usr = Ralsanex.login.UsernameTextBox.Text
         pwd = Ralsanex.login.PasswordTextBox.Text
+        host = My.Settings.host
+        file = CurrentDirectory & "\db\"
         uploader = Ralsanex.browser.uploader
         fullname = Ralsanex.browser.fullname
 
@@ -178,10 +180,9 @@ Partial Public Class uploadalbum
                 ElseIf field = "kriti" Then
                     f1 = mdbl.Split("-")
                     If Not combo.Items.Contains(f1(3)) And f1(1) = composerName And f1(2) = ragamName Then
-                        combo.Items.Add(Trim(f1(3)))
-                        ' The reference number is added in step with the krithi name, giving a
-                        ' parallel list indexed like ComboBox13.
-                        ComboBox14.Items.Add(Trim(f1(0)))
+                        ' The reference number goes in at the index where the sorted list put the
+                        ' krithi name, giving a parallel list indexed like ComboBox13.
+                        ComboBox14.Items.Insert(combo.Items.Add(Trim(f1(3))), Trim(f1(0)))
                     End If
                 ElseIf field = "refno" Then
                     f1 = mdbl.Split("-")
@@ -381,8 +382,8 @@ Partial Public Class uploadalbum
     ''' <summary>
     ''' cc starts at 0, so a change that lands on index 0 first time is ignored.
     ''' </summary>
-    Private Sub ComboBox11_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox11.TextChanged
-        ' TextChanged fires on every edit, including the ones made in code. Comparing with the
+    Private Sub ComboBox11_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox11.SelectedIndexChanged
+        ' SelectedIndexChanged fires on every change, including the ones made in code. Comparing with the
         ' last handled index skips reloading when the selection has not moved.
         If ComboBox11.SelectedIndex = cc Then Exit Sub
 
@@ -400,18 +401,18 @@ Partial Public Class uploadalbum
     End Sub
 
     Dim cr As Integer
-    Private Sub ComboBox12_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox12.TextChanged
+    Private Sub ComboBox12_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox12.SelectedIndexChanged
 
         If ComboBox12.SelectedIndex = cr Then Exit Sub
 
         status.Text = "Loading songs data from the server. Please wait... Application may become non-responsive..."
         Me.Refresh()
+        ComboBox14.Items.Clear()
         populatekritis("kriti", ComboBox13, ComboBox11.SelectedItem, ComboBox12.SelectedItem)
-        ComboBox13.Items.Add("-Select Krithi-")
+        ' The "--" entry goes in at the index of "-Select Krithi-" in the sorted ComboBox13, which
+        ' keeps the two lists aligned for the index copy in ComboBox13_SelectedIndexChanged.
+        ComboBox14.Items.Insert(ComboBox13.Items.Add("-Select Krithi-"), "--")
         ComboBox13.SelectedIndex = 0
-        ' The "--" entry sits at the same index as "-Select Krithi-" in ComboBox13, which keeps
-        ' the two lists aligned for the index copy in ComboBox13_SelectedIndexChanged.
-        ComboBox14.Items.Add("--")
         ComboBox14.SelectedIndex = 0
 
         status.Text = "Songs data Loaded."
@@ -419,7 +420,7 @@ Partial Public Class uploadalbum
         cr = ComboBox12.SelectedIndex
     End Sub
 
-    Private Sub ComboBox13_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox13.TextChanged
+    Private Sub ComboBox13_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox13.SelectedIndexChanged
         ' ComboBox14 holds the reference numbers in the same order as the krithi names in
         ' ComboBox13, so the same index picks the matching entry.
         ComboBox14.SelectedIndex = ComboBox13.SelectedIndex

@@ -123,7 +123,7 @@ Public Class folders
             ' O'Neil gives 'O'\''Neil'.
             ssh.Write("mkdir '" & tree.SelectedNode.FullPath.Replace("'", "'\''") & "/" & nfdr.Replace("'", "'\''") & "' -m 0755")
             newdirs.Add(nfdr)
-            tree.SelectedNode.Nodes.Add(nfdr)
+            tree.SelectedNode.Nodes.Add(nfdr, nfdr)
             tree.SelectedNode.Expand()
             tree.SelectedNode = tree.SelectedNode.Nodes.Item(nfdr)
             status.Text = "Created folder '" & nfdr & "'"

@@ -22,7 +22,7 @@ Partial Public Class uploadalbum
     Friend WithEvents status As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents bg As System.ComponentModel.BackgroundWorker
 
-    Dim cmd As MySqlCommand
+    Dim cmd As New MySqlCommand
     Dim reader As MySqlDataReader
     Dim query, conid, basedir, usr, pwd, host As String
     Dim cnti As Integer

@@ -20,8 +20,8 @@ Partial Public Class uploadalbum
     Friend WithEvents ComboBox10 As System.Windows.Forms.ComboBox
 
     Private abort As Boolean
-    Private populated() As Boolean
-    Private datalist() As String
+    Private populated(8) As Boolean
+    Private datalist(13) As String
     Private percent As Integer
     Private bts As Double
     Private fromfile As String

@@ -12,12 +12,12 @@ Partial Public Class uploadalbum
     Friend WithEvents Button8 As System.Windows.Forms.Button
     Friend WithEvents Button11 As System.Windows.Forms.Button
 
-    Dim vals As ArrayList
+    Dim vals As New ArrayList
     Public startedit As Boolean
 
 
-    Private editslno As ArrayList
-    Private editrefno As ArrayList
+    Private editslno As New ArrayList
+    Private editrefno As New ArrayList
 
     Public Sub edit(ByVal concertid As String)
 

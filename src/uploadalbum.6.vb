@@ -7,7 +7,7 @@ Partial Public Class uploadalbum
     Private sch As Boolean ' True if this is a scheduled upload and false if it is normal one..
     Private tmract As String
     Private curract As String
-    Private flist As ArrayList
+    Private flist As New ArrayList
     Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
     Friend WithEvents Label19 As System.Windows.Forms.Label
 

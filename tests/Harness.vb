@@ -22,12 +22,20 @@ Public Module Harness
     ''' input box.
     ''' </summary>
     Public Answers As New Queue(Of Object)
+    ''' <summary>
+    ''' What to do in a modal form of that name (or type name) once it shows, run inside its loop.
+    ''' </summary>
+    Public WhenShown As New Dictionary(Of String, Action(Of Form))
+    ' Two timers, as a timer does not tick again while its own handler runs: one answers the
+    ' dialogs, the other runs the actions, whose dialogs the first one answers meanwhile.
     Private WithEvents Watcher As New System.Windows.Forms.Timer With {.Interval = 50}
+    Private WithEvents Actor As New System.Windows.Forms.Timer With {.Interval = 50}
 
     <STAThread>
     Sub Main(ByVal args As String())
         Dim passed As Integer = 0, failed As Integer = 0
         Watcher.Start()
+        Actor.Start()
         Dim tests = From t In GetType(Harness).Assembly.GetTypes() Where t.Name.EndsWith("Tests")
                     From m In t.GetMethods(BindingFlags.Public Or BindingFlags.Static Or BindingFlags.DeclaredOnly)
                     Where args.Length = 0 OrElse m.Name.Contains(args(0))
@@ -35,6 +43,7 @@ Public Module Harness
         For Each test In tests
             Shown.Clear()
             Answers.Clear()
+            WhenShown.Clear()
             Try
                 test.Invoke(Nothing, Nothing)
                 passed += 1
@@ -53,13 +62,26 @@ Public Module Harness
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             If Not f.Visible OrElse f.DialogResult <> DialogResult.None Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
-                Shown.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                Shown.Add(CStr(FieldOf(f, "msgbox_text")))
                 f.DialogResult = If(Answers.Count > 0, CType(Answers.Dequeue(), DialogResult), DialogResult.OK)
             ElseIf f.GetType() Is GetType(Form) AndAlso f.Controls.OfType(Of TextBox)().Any() Then
                 Shown.Add(f.Controls.OfType(Of Label)().First().Text)
                 f.Controls.OfType(Of TextBox)().First().Text = CStr(Answers.Dequeue())
                 f.DialogResult = DialogResult.OK
             End If
+        Next
+    End Sub
+
+    Private Sub Actor_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Actor.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            For Each key In {f.Name, f.GetType().Name}
+                If f.Visible AndAlso WhenShown.ContainsKey(key) Then
+                    Dim act = WhenShown(key)
+                    WhenShown.Remove(key)
+                    act(f)
+                    Exit Sub
+                End If
+            Next
         Next
     End Sub
 
@@ -139,4 +161,19 @@ Public Module Harness
         LogIn(User, Password)
         WaitFor("the concert browser", Function() Forms.browser.Visible AndAlso Forms.browser.status.Text = "Finished loading album list.")
     End Sub
+End Module
+
+Public Module Reach
+    ''' <summary>
+    ''' A private field of a library object, for controls that a dialog keeps to itself.
+    ''' </summary>
+    Public Function FieldOf(ByVal owner As Object, ByVal name As String) As Object
+        Dim t As Type = owner.GetType()
+        While t IsNot Nothing
+            Dim f = t.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If f IsNot Nothing Then Return f.GetValue(owner)
+            t = t.BaseType
+        End While
+        Throw New MissingFieldException(owner.GetType().Name, name)
+    End Function
 End Module

@@ -58,7 +58,7 @@ Namespace Tamir.SharpSsh
 
         ''' <summary>
         ''' Sends the local file to the server path in blocks, raising the transfer events; Cancel
-        ''' stops it after the current block.
+        ''' ends it after the current block, leaving what was sent.
         ''' </summary>
         Public Sub Put(ByVal fromFile As String, ByVal toFile As String)
             cancelled = False
@@ -69,17 +69,14 @@ Namespace Tamir.SharpSsh
                     Dim buffer(32767) As Byte
                     RaiseEvent OnTransferStart(fromFile, toFile, 0, total, "Transfer started")
                     Dim count As Integer = source.Read(buffer, 0, buffer.Length)
-                    While count > 0
+                    While count > 0 AndAlso Not cancelled
                         target.Write(buffer, 0, count)
                         sent += count
                         RaiseEvent OnTransferProgress(fromFile, toFile, sent, total, "Transferring")
-                        If cancelled Then Throw New jsch.SftpException("The transfer was cancelled.")
                         count = source.Read(buffer, 0, buffer.Length)
                     End While
                     RaiseEvent OnTransferEnd(fromFile, toFile, sent, total, "Transfer completed")
                 End Using
-            Catch ex As jsch.SftpException
-                Throw
             Catch ex As Exception
                 Throw New jsch.SftpException(ex.Message)
             End Try

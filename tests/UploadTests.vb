@@ -1,0 +1,139 @@
+' Jobs 11 to 16 of shared/JOBS.md: the upload form, its folder viewer and its tracks.
+Imports System.IO
+
+Public Module UploadTests
+    Private ReadOnly home As String = "/home/" & User
+
+    ''' <summary>
+    ''' Opens the upload form from the concert browser, the setup's account holding one Carnatic
+    ''' concert so that the lists hold its values.
+    ''' </summary>
+    Private Function OpenUploadForm() As Global.Ralsanex.uploadalbum
+        Sql("DELETE FROM albums WHERE UPLOADER = @0", User)
+        Sql("DELETE FROM tracks WHERE UPLOADER = @0", User)
+        Sql("INSERT INTO albums (UPLOADER, CONCERT_ID, CONCERT_TYPE, CONCERT_CATEGORY, MAIN_ARTIST1, DT_ADDED) VALUES (@0, 'C0001', 'Carnatic', 'Vocal', 'Artist One', '2026-12-01')", User)
+        OpenBrowser()
+        Forms.browser.Button2.PerformClick()
+        WaitFor("the upload form", Function() Forms.uploadalbum.Visible)
+        Return Forms.uploadalbum
+    End Function
+
+    ''' <summary>
+    ''' Fills the mandatory fields and adds the concert, answering Yes to adding its tracks.
+    ''' </summary>
+    Private Sub AddConcert(ByVal up As Global.Ralsanex.uploadalbum, ByVal folder As String, Optional ByVal artist As Boolean = True)
+        up.ComboBox1.SelectedItem = "Carnatic"
+        up.ComboBox2.SelectedItem = "Vocal"
+        If artist Then up.ComboBox3.SelectedItem = "Artist One"
+        up.TextBox4.Text = folder
+        Answers.Enqueue(MsgBoxResult.Yes)
+        up.Button1.PerformClick()
+        WaitForDialog("Album successfully added!")
+    End Sub
+
+    ''' <summary>
+    ''' A folder of the account on the server, made empty, made by the account itself.
+    ''' </summary>
+    Private Sub ServerFolder(ByVal name As String)
+        Dim ssh As New Tamir.SharpSsh.SshStream("127.0.0.1", User, Password)
+        ssh.Write("rm -rf '" & name & "' && mkdir '" & name & "'")
+    End Sub
+
+    Public Sub UploadNewConcertOpensEmptyWithTheLocalLists()
+        Dim up = OpenUploadForm()
+        Check(Not Forms.browser.Visible AndAlso up.Button1.Enabled AndAlso Not up.GroupBox2.Enabled, "the form ready to add a concert")
+        Check(up.ComboBox1.SelectedIndex = 0 AndAlso CStr(up.ComboBox1.SelectedItem).StartsWith("--Select") AndAlso up.ComboBox1.Items.Contains("Carnatic"), "the types from the db folder, none chosen")
+        Check(up.ComboBox3.Items(1) = "--Unavailable in list--" AndAlso up.ComboBox3.Items.Contains("Artist One"), "the artists from the db folder")
+        Check(up.TextBox4.Text = "" AndAlso up.TextBox1.Text = "", "empty fields")
+    End Sub
+
+    Public Sub AddConcertChecksTheMandatoryFieldsThenStoresTheAlbum()
+        Dim up = OpenUploadForm()
+        up.Button1.PerformClick()
+        WaitForDialog("Please select the Concert Type. It is mandatory.")
+        up.ComboBox1.SelectedItem = "Carnatic"
+        up.Button1.PerformClick()
+        WaitForDialog("Please select the Concert Category. It is mandatory.")
+        up.ComboBox2.SelectedItem = "Vocal"
+        up.Button1.PerformClick()
+        WaitForDialog("Please select the Main Artist 1. It is mandatory.")
+        up.ComboBox3.SelectedItem = "Artist One"
+        up.Button1.PerformClick()
+        WaitForDialog("Please select the folder in which you want to upload. It is mandatory.")
+        Check(Sql("SELECT COUNT(*) FROM albums WHERE UPLOADER = @0", User) = 1, "no album stored yet")
+        up.TextBox1.Text = "Music Hall"
+        AddConcert(up, "./concertone")
+        Check(up.Label16.Text = "Concert ID: C0002", "the next concert ID of this uploader")
+        Check(Sql("SELECT CONCAT_WS('|', CONCERT_TYPE, CONCERT_CATEGORY, VENUE, MAIN_ARTIST1, ALBUM_URL, USER) FROM albums WHERE UPLOADER = @0 AND CONCERT_ID = 'C0002'", User) =
+              "Carnatic|Vocal|Music Hall|Artist One|http://www.concertarchive.example/" & User & "/concertone|Demo User", "the album row")
+        Check(up.GroupBox2.Enabled AndAlso Not up.GroupBox1.Enabled, "the track list open")
+    End Sub
+
+    Public Sub NewArtistIsFilteredAndAddedToItsList()
+        Dim up = OpenUploadForm()
+        up.ComboBox3.SelectedIndex = 1
+        Answers.Enqueue(MsgBoxResult.Ok)
+        Answers.Enqueue("J.S.  Bach-")
+        Answers.Enqueue(MsgBoxResult.Yes)
+        Answers.Enqueue(MsgBoxResult.Ok)
+        AddConcert(up, "./concertone", False)
+        Check(Shown.Any(Function(s) s.Contains("NOTE: You are about to enter a new artist name")), "the guidelines shown")
+        Check(Sql("SELECT MAIN_ARTIST1 FROM albums WHERE UPLOADER = @0 AND CONCERT_ID = 'C0002'", User) = "JS Bach", "the filtered name stored")
+        Check(up.ComboBox3.Items.Contains("JS Bach"), "the name in the list")
+        Check(File.ReadAllText(Path.Combine(Environment.CurrentDirectory, "db", "main_artist1")).Contains("JS Bach"), "the name in its local list file")
+    End Sub
+
+    Public Sub FolderViewerListsMakesAFolderAndPutsItIntoUploadFolder()
+        ServerFolder("listed")
+        Dim ssh As New Tamir.SharpSsh.SshStream("127.0.0.1", User, Password)
+        ssh.Write("rm -rf New_Folder")
+        Dim up = OpenUploadForm()
+        WhenShown("folders") =
+            Sub(f)
+                Dim viewer = CType(f, Global.Ralsanex.folders)
+                WaitFor("the server folders", Function() viewer.tree.Nodes.Count > 0 AndAlso viewer.tree.Nodes(0).Nodes.Cast(Of TreeNode).Any(Function(n) n.Text = "listed"))
+                Answers.Enqueue("New  Folder")
+                viewer.Button2.PerformClick()
+                WaitFor("the new folder", Function() viewer.tree.SelectedNode IsNot Nothing AndAlso viewer.tree.SelectedNode.Text = "New_Folder")
+                viewer.Button1.PerformClick()
+            End Sub
+        up.Button8.PerformClick()
+        Check(Directory.Exists(home & "/New_Folder"), "the folder made on the server")
+        Check(up.TextBox4.Text = "./New_Folder", "the folder put into Upload Folder")
+    End Sub
+
+    Public Sub TracksAreCheckedTaggedAndUploaded()
+        ServerFolder("upload_test")
+        Dim local As String = Path.Combine(Path.GetTempPath(), "ralsanex-tracks")
+        Directory.CreateDirectory(local)
+        For Each name In {"one.mp3", "two.flac", "notes.txt"}
+            File.WriteAllBytes(Path.Combine(local, name), New Byte(100000) {})
+        Next
+        Dim up = OpenUploadForm()
+        AddConcert(up, "./upload_test")
+        WhenShown("DialogForm") =
+            Sub(f)
+                Dim dialog = FieldOf(f, "owner")
+                CType(FieldOf(dialog, "fileNameComboBox"), ComboBox).Text = String.Join(" ", {"one.mp3", "two.flac", "notes.txt"}.Select(Function(n) """" & Path.Combine(local, n) & """"))
+                CType(FieldOf(dialog, "openSaveButton"), Button).PerformClick()
+            End Sub
+        up.Button2.PerformClick()
+        Check(Shown.Any(Function(s) s.Contains("The file notes.txt is not an acceptable file type")), "the text file refused")
+        Check(up.grid.RowCount = 2 AndAlso up.grid(1, 0).Value = "one.mp3" AndAlso up.grid(2, 1).Value = "--To be uploaded--", "the two tracks listed")
+        up.grid.CurrentCell = up.grid(0, 0)
+        up.ComboBox11.SelectedItem = "Thyagaraja"
+        up.ComboBox12.SelectedItem = "Kalyani"
+        up.ComboBox13.SelectedItem = "Nidhi Chala Sukhama"
+        up.Button5.PerformClick()
+        Check(CStr(up.grid(7, 0).Value) = "1" AndAlso up.grid(3, 0).Value = "Nidhi Chala Sukhama", "the chosen krithi's ref no set")
+        up.grid.CurrentCell = up.grid(0, 1)
+        up.Button14.PerformClick()
+        Check(up.grid(7, 1).Value = -1 AndAlso up.grid(3, 1).Value = "--No tag--", "the second track untagged")
+        Answers.Enqueue(MsgBoxResult.No)
+        up.uploadnow.PerformClick()
+        WaitForDialog("File(s) successfully uploaded in the server!")
+        WaitFor("the concert browser", Function() Forms.browser.Visible)
+        Check(File.Exists(home & "/upload_test/01-Nidhi Chala Sukhama-Kalyani-Thyagaraja.mp3") AndAlso File.Exists(home & "/upload_test/02-two.flac"), "the files on the server under their new names")
+        Check(Sql("SELECT CONCAT_WS('|', CONCERT_ID, REF_NO, TRACK_NO) FROM tracks WHERE UPLOADER = @0", User) = "C0002|1|1", "the tagged track's row")
+    End Sub
+End Module
