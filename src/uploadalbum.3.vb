@@ -326,7 +326,7 @@ Partial Public Class uploadalbum
             Dim file As String = ""
             Dim target As Integer
             file = grid.Item(6, grid.CurrentRow.Index).Value
-            If file.IndexOf(":") < 0 Then
+            If file = "server" Then
                 If MsgBox(grid.Item(2, grid.CurrentRow.Index).Value & " already exist in the server." & Chr(13) & "Are you sure you want to delete it?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     Dim deletedname As Object = grid.Item(2, grid.CurrentRow.Index).Value
                     status.Text = "The selected file '" & grid.Item(2, grid.CurrentRow.Index).Value & "' is being deleted. Please wait... Application may become non-responsive..."

@@ -217,7 +217,7 @@ Partial Public Class uploadalbum
                 ' already on the server is renamed, and column 2 then holds the name without the
                 ' prefix.
                 If grid.Item(2, c).Value = "--To be uploaded--" Then
-                    grid.Item(1, c).Value = grid.Item(0, c).Value & "-" & newn & Path.GetExtension(grid.Item(2, c).Value)
+                    grid.Item(1, c).Value = grid.Item(0, c).Value & "-" & newn & Path.GetExtension(grid.Item(1, c).Value)
                 Else
                     renamefile(grid.Item(2, c).Value, grid.Item(0, c).Value & "-" & newn & Path.GetExtension(grid.Item(2, c).Value))
                     grid.Item(2, c).Value = newn & Path.GetExtension(grid.Item(2, c).Value)

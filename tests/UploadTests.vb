@@ -136,4 +136,59 @@ Public Module UploadTests
         Check(File.Exists(home & "/upload_test/01-Nidhi Chala Sukhama-Kalyani-Thyagaraja.mp3") AndAlso File.Exists(home & "/upload_test/02-two.flac"), "the files on the server under their new names")
         Check(Sql("SELECT CONCAT_WS('|', CONCERT_ID, REF_NO, TRACK_NO) FROM tracks WHERE UPLOADER = @0", User) = "C0002|1|1", "the tagged track's row")
     End Sub
+    ''' <summary>
+    ''' Adds a concert in the server folder and lists the local files through Add Track(s).
+    ''' </summary>
+    Private Function AddTracks(ByVal folder As String, ByVal sizes As Dictionary(Of String, Integer)) As Global.Ralsanex.uploadalbum
+        ServerFolder(folder)
+        Dim local As String = Path.Combine(Path.GetTempPath(), "ralsanex-tracks")
+        Directory.CreateDirectory(local)
+        For Each track In sizes
+            File.WriteAllBytes(Path.Combine(local, track.Key), New Byte(track.Value) {})
+        Next
+        Dim up = OpenUploadForm()
+        AddConcert(up, "./" & folder)
+        WhenShown("DialogForm") =
+            Sub(f)
+                Dim dialog = FieldOf(f, "owner")
+                CType(FieldOf(dialog, "fileNameComboBox"), ComboBox).Text = String.Join(" ", sizes.Keys.Select(Function(n) """" & Path.Combine(local, n) & """"))
+                CType(FieldOf(dialog, "openSaveButton"), Button).PerformClick()
+            End Sub
+        up.Button2.PerformClick()
+        Return up
+    End Function
+
+    Public Sub RenameAndRemoveWorkOnTracksNotYetUploaded()
+        Dim up = AddTracks("rename_test", New Dictionary(Of String, Integer) From {{"one.mp3", 1000}, {"two.flac", 1000}, {"three.ogg", 1000}})
+        up.grid.CurrentCell = up.grid(0, 0)
+        up.Button3.PerformClick()
+        Check(up.grid.RowCount = 2 AndAlso up.grid(1, 0).Value = "two.flac", "the first row removed")
+        Check(Not Shown.Any(Function(s) s.Contains("already exist in the server")), "no question about a server file")
+        up.grid.CurrentCell = up.grid(0, 0)
+        up.Button14.PerformClick()
+        up.Button14.PerformClick()
+        up.grid.CurrentCell = up.grid(0, 1)
+        Answers.Enqueue("Alapana")
+        up.Button15.PerformClick()
+        Check(up.grid(1, 1).Value = "03-Alapana.ogg", "the new name with the old extension")
+        Answers.Enqueue(MsgBoxResult.No)
+        up.uploadnow.PerformClick()
+        WaitForDialog("File(s) successfully uploaded in the server!")
+        Check(Directory.GetFiles(home & "/rename_test").Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).SequenceEqual({"02-two.flac", "03-Alapana.ogg"}), "the files uploaded under their names")
+    End Sub
+
+    Public Sub AbortStopsTheUploadAfterAConfirmation()
+        Dim up = AddTracks("abort_test", New Dictionary(Of String, Integer) From {{"big.mp3", 60000000}, {"small.mp3", 1000}})
+        up.grid.CurrentCell = up.grid(0, 0)
+        up.Button14.PerformClick()
+        up.Button14.PerformClick()
+        up.uploadnow.PerformClick()
+        Answers.Enqueue(MsgBoxResult.Yes)
+        up.uploadnow.PerformClick()
+        WaitForDialog("Upload aborted!")
+        WaitFor("the upload to stop", Function() Not up.bg.IsBusy)
+        Check(Not File.Exists(home & "/abort_test/02-small.mp3"), "the next track not uploaded")
+        Check(New FileInfo(home & "/abort_test/01-big.mp3").Length < 60000000, "the big track stopped")
+        Check(up.Button4.Text = "Up&load Track(s)", "the button ready to resume")
+    End Sub
 End Module
