@@ -92,6 +92,7 @@ Partial Public Class uploadalbum
         browser.Hide()
         ' The timer starts only when an existing concert is being edited and its id is set.
         If browser.editconcert And browser.concertid <> "" Then
+            tmract = "pop"
             tmr.Enabled = True
         End If
     End Sub
@@ -194,9 +195,9 @@ Partial Public Class uploadalbum
                         ' Track numbers are 1-based and padded to two digits: row 0 gives "01" and
                         ' row 9 gives "10". From row 99 on, the number has three digits.
                         grid.Item(0, index).Value = CStr(index + 1).PadLeft(2, "0")
-                        grid.Item(5, index).Value = f1(3)
+                        grid.Item(5, index).Value = f1(1)
                         grid.Item(4, index).Value = f1(2)
-                        grid.Item(3, index).Value = f1(1)
+                        grid.Item(3, index).Value = f1(3)
                         grid.Item(1, index).Value = "--File exists (tagged)--"
                         grid.Item(7, index).Value = f1(0)
                         ' Column 6 holds the local full path for picked files. "server" marks a

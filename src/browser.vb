@@ -77,7 +77,7 @@ Public Class browser
             uploadalbum.Show()
             uploadalbum.status.Text = "Loading album details from the server. Please wait... Application may become non-responsive..."
             uploadalbum.Refresh()
-            uploadalbum.startedit = True
+            uploadalbum.startedit = False
             uploadalbum.edit(concertid)
             Me.Hide()
         Else
@@ -149,7 +149,7 @@ Public Class browser
             Dim server As String = ""
             ' Drops the scheme, host and first lowercase path segment, leaving the folder path
             ' below that segment. For example, ".../audio/x/y" becomes "x/y".
-            server = Regex.Replace(url, "http://(.*\.??)musicarchive\.example/[a-z]+/", "", RegexOptions.IgnoreCase)
+            server = Regex.Replace(url, "http://(.*\.??)concertarchive\.example/[a-z]+/", "", RegexOptions.IgnoreCase)
 
             MsgBox(server)
 

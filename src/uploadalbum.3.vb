@@ -343,7 +343,7 @@ Partial Public Class uploadalbum
                         trackentry(3, target)
                     End If
                     grid.Rows.RemoveAt(target)
-                    If target < grid.Rows.Count - 1 Then
+                    If target < grid.Rows.Count Then
                         grid.CurrentCell = grid.Item(0, target)
                     Else
                         grid.CurrentCell = grid.Item(0, target - 1)

@@ -106,7 +106,7 @@ Partial Public Class uploadalbum
         Dim ss2 As String
 
         ss = Trim(vals(16))
-        ss2 = Regex.Replace(ss, "http://(.*\.??)recordings\.example/[a-z]+/", "", RegexOptions.IgnoreCase)
+        ss2 = Regex.Replace(ss, "http://(.*\.??)concertarchive\.example/[a-z]+/", "", RegexOptions.IgnoreCase)
 
         TextBox4.Text = "./" & ss2
 
@@ -162,7 +162,7 @@ Partial Public Class uploadalbum
         mailtext += "I have uploaded a " & ComboBox1.Text & " - " & ComboBox2.Text & " concert." & vbCrLf & vbCrLf
         ' Drops the first two characters of basedir, the "./" prefix form that edit writes into
         ' TextBox4. basedir must be at least two characters long.
-        mailtext += "http://www.recordings.example/" & usr & "/" & basedir.Substring(2) & "/" & vbCrLf & vbCrLf
+        mailtext += "http://www.concertarchive.example/" & usr & "/" & basedir.Substring(2) & "/" & vbCrLf & vbCrLf
 
         mailtext += "Concert details: " & vbCrLf
         mailtext = mailtext + "Concert ID: " & conid & vbCrLf

@@ -234,6 +234,7 @@ Partial Public Class uploadalbum
         basedir = TextBox4.Text
         GroupBox1.Enabled = False
         GroupBox2.Enabled = True
+        Panel2.Enabled = True
         Button12.Enabled = True
 
         'new approach...

@@ -47,4 +47,34 @@ Public Module AppTests
             If Not app.HasExited Then app.Kill()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Run in a child process of the tests: opens the concert browser, and the upload form if asked,
+    ''' closes that form and reports if the program is still running afterwards.
+    ''' </summary>
+    Public Sub CloseAndWait(ByVal form As String)
+        OpenBrowser()
+        If form = "uploadalbum" Then
+            Forms.browser.Button2.PerformClick()
+            WaitFor("the upload form", Function() Forms.uploadalbum.Visible)
+        End If
+        Console.WriteLine("closing " & form)
+        CType(If(form = "uploadalbum", CType(Forms.uploadalbum, Form), Forms.browser), Form).Close()
+        Dim deadline As Date = Now.AddSeconds(5)
+        While Now < deadline
+            Application.DoEvents()
+            Thread.Sleep(20)
+        End While
+        Console.WriteLine("still running")
+        Environment.Exit(3)
+    End Sub
+
+    Public Sub ClosingTheBrowserOrTheUploadFormEndsTheProgram()
+        For Each form In {"browser", "uploadalbum"}
+            Dim child = Process.Start(New ProcessStartInfo("mono", "Ralsanex.Tests.exe --close " & form) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim output As String = child.StandardOutput.ReadToEnd()
+            child.WaitForExit()
+            Check(output.Contains("closing " & form) AndAlso Not output.Contains("still running") AndAlso child.ExitCode = 0, "the program ended by closing the " & form & ": " & output)
+        Next
+    End Sub
 End Module

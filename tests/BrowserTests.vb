@@ -92,7 +92,7 @@ Public Module BrowserTests
         Process.Start(New ProcessStartInfo("chmod", "+x '" & opener & "'") With {.UseShellExecute = False}).WaitForExit()
         Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
         OpenBrowser()
-        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.browser.grid, {New DataGridViewCellEventArgs(5, 0)})
+        ClickCell(Forms.browser.grid, 5, 0)
         WaitFor("the web browser to be given the address", Function() File.Exists(opened) AndAlso File.ReadAllText(opened).Trim() <> "")
         Check(File.ReadAllText(opened).Trim().EndsWith("/http://www.concertarchive.example/" & User & "/one"), "the album's address opened")
     End Sub

@@ -33,12 +33,13 @@ Public Module Harness
 
     <STAThread>
     Sub Main(ByVal args As String())
+        If args.Length = 2 AndAlso args(0) = "--close" Then AppTests.CloseAndWait(args(1))
         Dim passed As Integer = 0, failed As Integer = 0
         Watcher.Start()
         Actor.Start()
         Dim tests = From t In GetType(Harness).Assembly.GetTypes() Where t.Name.EndsWith("Tests")
                     From m In t.GetMethods(BindingFlags.Public Or BindingFlags.Static Or BindingFlags.DeclaredOnly)
-                    Where args.Length = 0 OrElse m.Name.Contains(args(0))
+                    Where m.GetParameters().Length = 0 AndAlso (args.Length = 0 OrElse m.Name.Contains(args(0)))
                     Order By t.Name, m.MetadataToken Select m
         For Each test In tests
             Shown.Clear()
@@ -164,6 +165,14 @@ Public Module Harness
 End Module
 
 Public Module Reach
+    ''' <summary>
+    ''' Clicks the content of a grid cell, as a user does, making it the current cell.
+    ''' </summary>
+    Public Sub ClickCell(ByVal grid As DataGridView, ByVal column As Integer, ByVal row As Integer)
+        grid.CurrentCell = grid(column, row)
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(column, row)})
+    End Sub
+
     ''' <summary>
     ''' A private field of a library object, for controls that a dialog keeps to itself.
     ''' </summary>

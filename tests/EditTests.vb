@@ -1,0 +1,166 @@
+' Jobs 9 and 17 to 20 of shared/JOBS.md: edit, delete, mail text and the Krithi Browser.
+Imports System.IO
+
+Public Module EditTests
+    Private ReadOnly folder As String = "/home/" & User & "/edit_test"
+
+    ''' <summary>
+    ''' The concert C0005 of the setup's account in ./edit_test: a tagged and an untagged track.
+    ''' </summary>
+    Private Sub ConcertOnServer()
+        Dim ssh As New Tamir.SharpSsh.SshStream("127.0.0.1", User, Password)
+        ssh.Write("rm -rf edit_test && mkdir edit_test && cd edit_test && head -c 1000 /dev/zero > '01-Nidhi Chala Sukhama-Kalyani-Thyagaraja.mp3' && head -c 1000 /dev/zero > 02-two.flac && echo notes > notes.txt")
+        Sql("DELETE FROM albums WHERE UPLOADER = @0", User)
+        Sql("DELETE FROM tracks WHERE UPLOADER = @0", User)
+        Sql("INSERT INTO albums (UPLOADER, CONCERT_ID, CONCERT_TYPE, CONCERT_CATEGORY, VENUE, DESCRIPTION, CONCERT_DATE, MAIN_ARTIST1, VIOLIN, OTHER, ALBUM_URL, MEDIA, DT_ADDED) " &
+            "VALUES (@0, 'C0005', 'Carnatic', 'Vocal', 'Music Hall', 'Evening concert', '12/01/2026', 'Artist One', 'Sample Violinist', 'Tambura', @1, 'A', '2026-12-01')",
+            User, "http://www.concertarchive.example/" & User & "/edit_test")
+        Sql("INSERT INTO tracks VALUES ('C0005', @0, 1, 1)", User)
+    End Sub
+
+    ''' <summary>
+    ''' Selects the concert in the browser and clicks Edit.
+    ''' </summary>
+    Private Function EditConcert() As Global.Ralsanex.uploadalbum
+        OpenBrowser()
+        Forms.browser.grid.CurrentCell = Forms.browser.grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(1).Value = "C0005").Cells(1)
+        Forms.browser.Button1.PerformClick()
+        WaitFor("the concert loaded", Function() Forms.uploadalbum.Label16.Text = "Concert ID: C0005")
+        Return Forms.uploadalbum
+    End Function
+
+    ''' <summary>
+    ''' Update / Continue with nothing changed, answering Yes to editing the track list.
+    ''' </summary>
+    Private Function TrackList() As Global.Ralsanex.uploadalbum
+        Dim up = EditConcert()
+        Answers.Enqueue(MsgBoxResult.Yes)
+        up.Button11.PerformClick()
+        WaitFor("the track list", Function() up.grid.RowCount = 2)
+        Return up
+    End Function
+
+    Public Sub EditLoadsEveryFieldOfTheConcert()
+        Sql("DELETE FROM albums WHERE UPLOADER = @0", User)
+        OpenBrowser()
+        Forms.browser.Button1.PerformClick()
+        WaitForDialog("Select a concert and then click on edit button")
+        ConcertOnServer()
+        Dim up = EditConcert()
+        Check(up.ComboBox1.SelectedItem = "Carnatic" AndAlso up.ComboBox2.SelectedItem = "Vocal" AndAlso up.ComboBox3.SelectedItem = "Artist One" AndAlso up.ComboBox5.SelectedItem = "Sample Violinist", "the lists' values")
+        Check(up.TextBox1.Text = "Music Hall" AndAlso up.TextBox2.Text = "Evening concert" AndAlso up.TextBox3.Text = "Tambura" AndAlso up.DateTimePicker1.Value = New Date(2026, 12, 1), "the text fields and date")
+        Check(up.TextBox4.Text = "./edit_test", "the Upload Folder from the album's address")
+        Check(up.Button11.Enabled AndAlso Not up.Button1.Enabled AndAlso Not Forms.browser.Visible, "the form ready to update")
+        WaitFor("the editing title", Function() up.Text = "Editing concert - Concert ID: C0005 - Ralsanex Uploader")
+    End Sub
+
+    Public Sub UpdateSavesOnlyTheChangedFieldsAfterItsConfirmation()
+        ConcertOnServer()
+        Dim up = EditConcert()
+        up.TextBox1.Text = "New Hall"
+        up.ComboBox5.SelectedIndex = 0
+        Answers.Enqueue(MsgBoxResult.No)
+        up.Button11.PerformClick()
+        WaitForDialog("You are about to change the following details")
+        Check(Sql("SELECT VENUE FROM albums WHERE CONCERT_ID = 'C0005'") = "Music Hall", "nothing saved when declined")
+        Shown.Clear()
+        Answers.Enqueue(MsgBoxResult.Yes)
+        Answers.Enqueue(MsgBoxResult.No)
+        up.Button11.PerformClick()
+        WaitFor("the concert browser", Function() Forms.browser.Visible AndAlso Not up.Visible)
+        Check(Shown(0).Contains("VENUE = New Hall") AndAlso Not Shown(0).Contains("VIOLIN") AndAlso Not Shown(0).Contains("CONCERT_TYPE"), "only the venue in the confirmation")
+        Check(Sql("SELECT CONCAT_WS('|', VENUE, VIOLIN, DESCRIPTION) FROM albums WHERE CONCERT_ID = 'C0005'") = "New Hall|Sample Violinist|Evening concert", "only the venue saved")
+    End Sub
+
+    Public Sub TrackListShowsTheServerFilesWithTheirTagsAndUpdateTrackReTags()
+        ConcertOnServer()
+        Dim up = TrackList()
+        Check(up.grid(2, 0).Value = "01-Nidhi Chala Sukhama-Kalyani-Thyagaraja.mp3" AndAlso up.grid(1, 0).Value = "--File exists (tagged)--" AndAlso up.grid(3, 0).Value = "Nidhi Chala Sukhama", "the tagged file with its krithi")
+        Check(up.grid(2, 1).Value = "02-two.flac" AndAlso up.grid(1, 1).Value = "--File exists (untagged)--", "the untagged file; no other file listed")
+        up.grid.CurrentCell = up.grid(0, 1)
+        up.Button13.PerformClick()
+        up.ComboBox11.SelectedItem = "Thyagaraja"
+        up.ComboBox12.SelectedItem = "Kharaharapriya"
+        up.ComboBox13.SelectedItem = "Chakkani Raja"
+        Answers.Enqueue(MsgBoxResult.Yes)
+        up.Button5.PerformClick()
+        WaitForDialog("Do you wish to Refresh the selected track")
+        Check(File.Exists(folder & "/02-Chakkani Raja-Kharaharapriya-Thyagaraja.flac") AndAlso Not File.Exists(folder & "/02-two.flac"), "the file renamed on the server")
+        Check(Sql("SELECT REF_NO FROM tracks WHERE CONCERT_ID = 'C0005' AND TRACK_NO = 2") = 3, "the track row of the chosen krithi")
+    End Sub
+
+    Public Sub RenameAndRemoveWorkOnServerFiles()
+        ConcertOnServer()
+        Dim up = TrackList()
+        up.Button13.PerformClick()
+        ClickCell(up.grid, 1, 1)
+        Answers.Enqueue("Tanam")
+        up.Button15.PerformClick()
+        WaitFor("the renamed file", Function() File.Exists(folder & "/02-Tanam.flac"))
+        up.grid.CurrentCell = up.grid(0, 0)
+        Answers.Enqueue(MsgBoxResult.Yes)
+        up.Button3.PerformClick()
+        WaitForDialog("already exist in the server")
+        Check(Not File.Exists(folder & "/01-Nidhi Chala Sukhama-Kalyani-Thyagaraja.mp3") AndAlso up.grid.RowCount = 1, "the file removed from the server and the list")
+        Check(Sql("SELECT COUNT(*) FROM tracks WHERE CONCERT_ID = 'C0005'") = 0, "its track row removed")
+    End Sub
+
+    Public Sub MailTextIsShownAndSaved()
+        ConcertOnServer()
+        Dim up = TrackList()
+        Dim saved As String = Path.Combine(Path.GetTempPath(), "C0005-mail.txt")
+        File.Delete(saved)
+        Dim text As String = ""
+        WhenShown("Dialog3") =
+            Sub(f)
+                Dim mail = CType(f, Global.Ralsanex.Dialog3)
+                text = mail.TextBox1.Text
+                Check(mail.fname = "C0005-Artist One", "the file named after the concert")
+                WhenShown("DialogForm") =
+                    Sub(d)
+                        Dim dialog = FieldOf(d, "owner")
+                        CType(FieldOf(dialog, "fileNameComboBox"), ComboBox).Text = saved
+                        CType(FieldOf(dialog, "openSaveButton"), Button).PerformClick()
+                    End Sub
+                ' Clicked after this action ends, so that the save dialog gets its own action.
+                mail.BeginInvoke(Sub()
+                                     mail.Button1.PerformClick()
+                                     mail.Button2.PerformClick()
+                                 End Sub)
+            End Sub
+        up.Button10.PerformClick()
+        Check(text.Contains("http://www.concertarchive.example/" & User & "/edit_test/") AndAlso text.Contains("Concert ID: C0005") AndAlso text.Contains("Venue: Music Hall"), "the concert's details")
+        Check(text.Contains("01. Nidhi Chala Sukhama" & vbCrLf & "Ragam: Kalyani, Composer: Thyagaraja"), "the tagged track")
+        Check(File.ReadAllText(saved) = text, "the text saved")
+    End Sub
+
+    Public Sub KrithiBrowserFindsAKrithi()
+        ConcertOnServer()
+        Dim up = TrackList()
+        Dim found As String() = Nothing
+        WhenShown("Dialog1") =
+            Sub(f)
+                Dim krithis = CType(f, Global.Ralsanex.Dialog1)
+                krithis.TextBox1.Text = "chakkani"
+                krithis.Button1.PerformClick()
+                found = (From r As DataGridViewRow In krithis.grid.Rows Select String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)))).ToArray()
+                krithis.Button2.PerformClick()
+            End Sub
+        up.Button13.PerformClick()
+        up.Button17.PerformClick()
+        Check(found.SequenceEqual({"Chakkani Raja|Kharaharapriya|Thyagaraja|3"}), "the krithi with its ragam, composer and ref no")
+    End Sub
+
+    Public Sub DeleteRemovesTheAudioFilesTheRowsAndTheGridRow()
+        ConcertOnServer()
+        OpenBrowser()
+        Dim browser = Forms.browser
+        browser.grid.CurrentCell = browser.grid(1, 0)
+        Answers.Enqueue(MsgBoxResult.Yes)
+        browser.Button4.PerformClick()
+        WaitFor("the delete to end", Function() browser.status.Text.StartsWith("Successfully deleted the Concert ID: C0005"))
+        Check(Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).SequenceEqual({"notes.txt"}), "only the audio files removed")
+        Check(Sql("SELECT COUNT(*) FROM albums WHERE UPLOADER = @0", User) = 0 AndAlso Sql("SELECT COUNT(*) FROM tracks WHERE UPLOADER = @0", User) = 0, "the album and track rows removed")
+        Check(browser.grid.RowCount = 0, "the grid row removed")
+    End Sub
+End Module
