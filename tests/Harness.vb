@@ -1,6 +1,7 @@
 ' Runs the tests of this assembly (the public methods of each module whose name ends in "Tests")
 ' on one STA thread, answering the program's modal message and input boxes, and ends with the line
-' "N passed, N failed". An argument runs only the tests whose name holds it.
+' "N passed, N failed". An argument runs only the tests whose name holds it; "--close form" is the
+' child process of AppTests.ClosingTheBrowserOrTheUploadFormEndsTheProgram.
 Imports System.Reflection
 Imports System.Threading
 Imports MySql.Data.MySqlClient
@@ -33,10 +34,10 @@ Public Module Harness
 
     <STAThread>
     Sub Main(ByVal args As String())
-        If args.Length = 2 AndAlso args(0) = "--close" Then AppTests.CloseAndWait(args(1))
-        Dim passed As Integer = 0, failed As Integer = 0
         Watcher.Start()
         Actor.Start()
+        If args.Length = 2 AndAlso args(0) = "--close" Then AppTests.CloseAndWait(args(1))
+        Dim passed As Integer = 0, failed As Integer = 0
         Dim tests = From t In GetType(Harness).Assembly.GetTypes() Where t.Name.EndsWith("Tests")
                     From m In t.GetMethods(BindingFlags.Public Or BindingFlags.Static Or BindingFlags.DeclaredOnly)
                     Where m.GetParameters().Length = 0 AndAlso (args.Length = 0 OrElse m.Name.Contains(args(0)))
