@@ -103,21 +103,7 @@ Public Module UploadTests
     End Sub
 
     Public Sub TracksAreCheckedTaggedAndUploaded()
-        ServerFolder("upload_test")
-        Dim local As String = Path.Combine(Path.GetTempPath(), "ralsanex-tracks")
-        Directory.CreateDirectory(local)
-        For Each name In {"one.mp3", "two.flac", "notes.txt"}
-            File.WriteAllBytes(Path.Combine(local, name), New Byte(100000) {})
-        Next
-        Dim up = OpenUploadForm()
-        AddConcert(up, "./upload_test")
-        WhenShown("DialogForm") =
-            Sub(f)
-                Dim dialog = FieldOf(f, "owner")
-                CType(FieldOf(dialog, "fileNameComboBox"), ComboBox).Text = String.Join(" ", {"one.mp3", "two.flac", "notes.txt"}.Select(Function(n) """" & Path.Combine(local, n) & """"))
-                CType(FieldOf(dialog, "openSaveButton"), Button).PerformClick()
-            End Sub
-        up.Button2.PerformClick()
+        Dim up = AddTracks("upload_test", New Dictionary(Of String, Integer) From {{"one.mp3", 100000}, {"two.flac", 100000}, {"notes.txt", 100000}})
         Check(Shown.Any(Function(s) s.Contains("The file notes.txt is not an acceptable file type")), "the text file refused")
         Check(up.grid.RowCount = 2 AndAlso up.grid(1, 0).Value = "one.mp3" AndAlso up.grid(2, 1).Value = "--To be uploaded--", "the two tracks listed")
         up.grid.CurrentCell = up.grid(0, 0)
