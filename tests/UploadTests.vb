@@ -177,4 +177,14 @@ Public Module UploadTests
         Check(New FileInfo(home & "/abort_test/01-big.mp3").Length < 60000000, "the big track stopped")
         Check(up.Button4.Text = "Up&load Track(s)", "the button ready to resume")
     End Sub
+
+    Public Sub ScheduleUploadAndViewSchedulerSayWorkInProgress()
+        Dim up = AddTracks("schedule_test", New Dictionary(Of String, Integer) From {{"one.mp3", 1000}})
+        up.scheduleupload.PerformClick()
+        WaitForDialog("Work in progress")
+        Shown.Clear()
+        up.Button12.PerformClick()
+        WaitForDialog("Work in progress")
+        Check(Not File.Exists(Path.Combine(Environment.CurrentDirectory, User & "-scheduler")), "nothing queued")
+    End Sub
 End Module
