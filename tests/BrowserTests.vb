@@ -19,7 +19,7 @@ Public Module BrowserTests
     End Function
 
     Public Sub LocalDatabaseUpdatesAtLoadAndFromTheMenu()
-        Dim db As String = Path.Combine(Environment.CurrentDirectory, "db")
+        Dim db As String = Path.GetDirectoryName(Global.Ralsanex.waitform.listfile("kritilist"))
         If Directory.Exists(db) Then Directory.Delete(db, True)
         OpenBrowser()
         Check(Not Shown.Any(), "no message at load")

@@ -80,7 +80,7 @@ Public Module UploadTests
         Check(Shown.Any(Function(s) s.Contains("NOTE: You are about to enter a new artist name")), "the guidelines shown")
         Check(Sql("SELECT MAIN_ARTIST1 FROM albums WHERE UPLOADER = @0 AND CONCERT_ID = 'C0002'", User) = "JS Bach", "the filtered name stored")
         Check(up.ComboBox3.Items.Contains("JS Bach"), "the name in the list")
-        Check(File.ReadAllText(Path.Combine(Environment.CurrentDirectory, "db", "main_artist1")).Contains("JS Bach"), "the name in its local list file")
+        Check(File.ReadAllText(Global.Ralsanex.waitform.listfile("main_artist1")).Contains("JS Bach"), "the name in its local list file")
     End Sub
 
     Public Sub FolderViewerListsMakesAFolderAndPutsItIntoUploadFolder()
