@@ -114,6 +114,7 @@ Partial Class browser
         Me.cid.HeaderText = "Concert ID"
         Me.cid.Name = "cid"
         Me.cid.ReadOnly = True
+        Me.cid.Width = 100
         Me.cid.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         '
         'concerttype

@@ -107,7 +107,13 @@ Public Class browser
         If e.ColumnIndex = 5 And e.RowIndex > -1 Then
             ' Columns 6 and 5 join back into the full folder URL, which is the reverse of the
             ' split done in bg_DoWork.
-            proc.Start(grid.Item(6, e.RowIndex).Value & grid.Item(5, e.RowIndex).Value)
+            Dim url As String = grid.Item(6, e.RowIndex).Value & grid.Item(5, e.RowIndex).Value
+            Try
+                proc.Start(url)
+            Catch ex As System.ComponentModel.Win32Exception
+                ' Where shell execute cannot open an address (Mono), the desktop's opener gets it.
+                proc.Start("xdg-open", url)
+            End Try
         End If
     End Sub
 
@@ -286,7 +292,7 @@ Public Class browser
                     ' Only files with these audio extensions are removed, and the extension is
                     ' lowercased first, so ".MP3" also matches. Other files and the folder itself
                     ' stay on the server.
-                    Dim extensions() = New String() {".wma", ".wav", ".mp3", ".flac"}
+                    Dim extensions() = New String() {".wma", ".wav", ".mp3", ".flac", ".ogg"}
                     sftp.Connect()
                     Try
                         fl = sftp.GetFileList(serverpath)
@@ -445,6 +451,8 @@ Public Class browser
     ''' Restores the placeholder and gives Enter back to Upload New Concert.
     ''' </summary>
     Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.LostFocus
+        ' Enter and the Search button move the focus to Button6 before its click: the text stays for the search.
+        If sender Is TextBox1 AndAlso ActiveControl Is Button6 Then Exit Sub
         AcceptButton = Button2
         TextBox1.Text = "Search Box"
         TextBox1.ForeColor = Color.Gray

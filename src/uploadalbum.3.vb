@@ -345,7 +345,7 @@ Partial Public Class uploadalbum
                     grid.Rows.RemoveAt(target)
                     If target < grid.Rows.Count Then
                         grid.CurrentCell = grid.Item(0, target)
-                    Else
+                    ElseIf target > 0 Then
                         grid.CurrentCell = grid.Item(0, target - 1)
                     End If
                     Me.Refresh()

@@ -246,8 +246,8 @@ Partial Public Class uploadalbum
 
         status.Text = "Loading track list from the server. Please wait... Application may become non-responsive..."
 
-        ComboBox11.Items.Add("-Select Composer-")
         Call populatekritis("composer", ComboBox11, "", "", "", "")
+        ComboBox11.Items.Add("-Select Composer-")
         ComboBox11.SelectedIndex = 0
         Call getflist(basedir)                               'get the file list
         Me.Refresh()

@@ -33,9 +33,9 @@ Partial Public Class uploadalbum
         End Try
         ' The catch does not rethrow, so Close runs whether or not the listing failed.
         sftp.Close()
-        Dim values As String() = {".wma", ".wav", ".mp3", ".flac"}
+        Dim values As String() = {".wma", ".wav", ".mp3", ".flac", ".ogg"}
         For Each item As String In itemsi
-            ' Only .wma, .wav, .mp3 and .flac are kept, compared in lower case, so "Track01.MP3"
+            ' Only .wma, .wav, .mp3, .flac and .ogg are kept, compared in lower case, so "Track01.MP3"
             ' matches. A name with no extension gives "" and is skipped.
             If Array.IndexOf(values, Path.GetExtension(item).ToLower) <> -1 Then
                 flist.Add(item)
@@ -99,6 +99,7 @@ Partial Public Class uploadalbum
                     End Try
                 Else
                     Cursor = Cursors.Arrow
+                    Button4.Text = "Up&load Track(s)"
                     GroupBox1.Enabled = True
                     Refresh()
                     ' sch separates a normal upload (False) from a scheduled one (True).
@@ -214,13 +215,12 @@ Partial Public Class uploadalbum
             newn = Regex.Replace(newn, nda, "_")
             If MsgBox("Are you sure you want to rename " & grid.Item(2, c).Value & " to " & newn & "?") = MsgBoxResult.Ok Then
                 ' A track not yet uploaded only changes its target name in column 1. A file
-                ' already on the server is renamed, and column 2 then holds the name without the
-                ' prefix.
+                ' already on the server is renamed, and column 2 then holds its new name.
                 If grid.Item(2, c).Value = "--To be uploaded--" Then
                     grid.Item(1, c).Value = grid.Item(0, c).Value & "-" & newn & Path.GetExtension(grid.Item(1, c).Value)
                 Else
                     renamefile(grid.Item(2, c).Value, grid.Item(0, c).Value & "-" & newn & Path.GetExtension(grid.Item(2, c).Value))
-                    grid.Item(2, c).Value = newn & Path.GetExtension(grid.Item(2, c).Value)
+                    grid.Item(2, c).Value = grid.Item(0, c).Value & "-" & newn & Path.GetExtension(grid.Item(2, c).Value)
                 End If
             End If
         Else

@@ -5,7 +5,7 @@ Imports System.Threading
 
 Public Module AppTests
 
-    Private Function Xdotool(ByVal args As String) As String
+    Friend Function Xdotool(ByVal args As String) As String
         Dim p = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim output As String = p.StandardOutput.ReadToEnd()
         p.WaitForExit()

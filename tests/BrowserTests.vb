@@ -57,44 +57,65 @@ Public Module BrowserTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Clicks the middle of the control with the mouse, through X.
+    ''' </summary>
+    Private Sub ClickOn(ByVal control As Control)
+        Dim p As Point = control.PointToScreen(New Point(control.Width \ 2, control.Height \ 2))
+        AppTests.Xdotool("mousemove " & p.X & " " & p.Y & " click 1")
+    End Sub
+
+    ''' <summary>
+    ''' As a user searches: clicks into the search box, types the words, then presses Enter or
+    ''' clicks Search. Mono's message loop hands a key to the focused control's PreProcessMessage,
+    ''' which the tests' DoEvents skips, so Enter is given to it as that loop does.
+    ''' </summary>
+    Private Sub Search(ByVal words As String, Optional ByVal byButton As Boolean = False)
+        Dim box = Forms.browser.TextBox1
+        ClickOn(box)
+        WaitFor("the search box focused", Function() box.Focused AndAlso box.Text = "")
+        AppTests.Xdotool("type """ & words & """")
+        WaitFor("the words typed", Function() box.Text = words)
+        If byButton Then
+            ClickOn(Forms.browser.Button6)
+        Else
+            box.PreProcessMessage(Message.Create(box.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero))
+        End If
+    End Sub
+
     Public Sub SearchFindsInAllFieldsOrOneColumn()
         SetAlbums({"C0001", "Carnatic", "Vocal", "Artist One", "one"}, {"H0001", "Hindustani", "Instrumental", "Artist Two", "two"})
         OpenBrowser()
         Dim browser = Forms.browser
         browser.searchcat.SelectedIndex = 0
-        browser.TextBox1.Text = "artist TWO"
-        browser.Button6.PerformClick()
-        Check(GridColumn(1).SequenceEqual({"H0001"}), "a case-insensitive match in any field")
+        Search("artist TWO")
+        WaitFor("a case-insensitive match in any field", Function() GridColumn(1).SequenceEqual({"H0001"}))
         browser.searchcat.SelectedIndex = 2
-        browser.TextBox1.Text = "carnatic"
-        browser.Button6.PerformClick()
-        Check(GridColumn(1).SequenceEqual({"C0001"}), "a match in the Type column only")
-        browser.TextBox1.Text = "vocal"
-        browser.Button6.PerformClick()
+        Search("carnatic", True)
+        WaitFor("a match in the Type column only", Function() GridColumn(1).SequenceEqual({"C0001"}))
+        Search("vocal")
         WaitForDialog("Your search returned no matches")
-        browser.TextBox1.Text = " "
-        browser.Button6.PerformClick()
+        Check(browser.TextBox1.Text = "Search Box", "the placeholder back")
+        Search(" ")
         WaitForDialog("Enter a value in the search box")
     End Sub
 
     ''' <summary>
-    ''' Mono hands the address of Process.Start to a program found by that name on the PATH before
-    ''' any desktop opener, so a script placed under the address stands in for the web browser.
+    ''' With no desktop running, xdg-open hands the address to $BROWSER: a script that records it.
     ''' </summary>
     Public Sub FolderLinkOpensTheAlbumAddress()
         SetAlbums({"C0001", "Carnatic", "Vocal", "Artist One", "one"})
-        Dim bin As String = Path.Combine(Path.GetTempPath(), "ralsanex-opener")
-        Dim opener As String = bin & "/http://www.concertarchive.example/" & User & "/one"
-        Dim opened As String = Path.Combine(bin, "opened")
-        Directory.CreateDirectory(Path.GetDirectoryName(opener))
+        Dim opener As String = Path.Combine(Path.GetTempPath(), "ralsanex-browser")
+        Dim opened As String = opener & ".opened"
         File.Delete(opened)
-        File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$0"" > '" & opened & "'" & vbLf)
+        File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" > '" & opened & "'" & vbLf)
         Process.Start(New ProcessStartInfo("chmod", "+x '" & opener & "'") With {.UseShellExecute = False}).WaitForExit()
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Environment.SetEnvironmentVariable("BROWSER", opener)
         OpenBrowser()
         ClickCell(Forms.browser.grid, 5, 0)
         WaitFor("the web browser to be given the address", Function() File.Exists(opened) AndAlso File.ReadAllText(opened).Trim() <> "")
-        Check(File.ReadAllText(opened).Trim().EndsWith("/http://www.concertarchive.example/" & User & "/one"), "the album's address opened")
+        Check(File.ReadAllText(opened).Trim() = "http://www.concertarchive.example/" & User & "/one", "the album's address opened")
+        Check(Forms.browser.Visible, "the concert browser still open")
     End Sub
 
     Public Sub ViewSchedulerSaysWorkInProgress()

@@ -5,17 +5,18 @@ Public Module EditTests
     Private ReadOnly folder As String = "/home/" & User & "/edit_test"
 
     ''' <summary>
-    ''' The concert C0005 of the setup's account in ./edit_test: a tagged and an untagged track.
+    ''' The concert C0005 of the setup's account in ./edit_test: two tagged tracks, one of them an
+    ''' .ogg, and an untagged one.
     ''' </summary>
     Private Sub ConcertOnServer()
         Dim ssh As New Tamir.SharpSsh.SshStream("127.0.0.1", User, Password)
-        ssh.Write("rm -rf edit_test && mkdir edit_test && cd edit_test && head -c 1000 /dev/zero > '01-Nidhi Chala Sukhama-Kalyani-Thyagaraja.mp3' && head -c 1000 /dev/zero > 02-two.flac && echo notes > notes.txt")
+        ssh.Write("rm -rf edit_test && mkdir edit_test && cd edit_test && head -c 1000 /dev/zero > '01-Nidhi Chala Sukhama-Kalyani-Thyagaraja.mp3' && head -c 1000 /dev/zero > '02-Chakkani Raja-Kharaharapriya-Thyagaraja.ogg' && head -c 1000 /dev/zero > 03-two.flac && echo notes > notes.txt")
         Sql("DELETE FROM albums WHERE UPLOADER = @0", User)
         Sql("DELETE FROM tracks WHERE UPLOADER = @0", User)
         Sql("INSERT INTO albums (UPLOADER, CONCERT_ID, CONCERT_TYPE, CONCERT_CATEGORY, VENUE, DESCRIPTION, CONCERT_DATE, MAIN_ARTIST1, VIOLIN, OTHER, ALBUM_URL, MEDIA, DT_ADDED) " &
             "VALUES (@0, 'C0005', 'Carnatic', 'Vocal', 'Music Hall', 'Evening concert', '12/01/2026', 'Artist One', 'Sample Violinist', 'Tambura', @1, 'A', '2026-12-01')",
             User, "http://www.concertarchive.example/" & User & "/edit_test")
-        Sql("INSERT INTO tracks VALUES ('C0005', @0, 1, 1)", User)
+        Sql("INSERT INTO tracks VALUES ('C0005', @0, 1, 1), ('C0005', @0, 3, 2)", User)
     End Sub
 
     ''' <summary>
@@ -36,7 +37,7 @@ Public Module EditTests
         Dim up = EditConcert()
         Answers.Enqueue(MsgBoxResult.Yes)
         up.Button11.PerformClick()
-        WaitFor("the track list", Function() up.grid.RowCount = 2)
+        WaitFor("the track list", Function() up.grid.RowCount = 3)
         Return up
     End Function
 
@@ -76,33 +77,38 @@ Public Module EditTests
         ConcertOnServer()
         Dim up = TrackList()
         Check(up.grid(2, 0).Value = "01-Nidhi Chala Sukhama-Kalyani-Thyagaraja.mp3" AndAlso up.grid(1, 0).Value = "--File exists (tagged)--" AndAlso up.grid(3, 0).Value = "Nidhi Chala Sukhama", "the tagged file with its krithi")
-        Check(up.grid(2, 1).Value = "02-two.flac" AndAlso up.grid(1, 1).Value = "--File exists (untagged)--", "the untagged file; no other file listed")
-        up.grid.CurrentCell = up.grid(0, 1)
+        Check(up.grid(2, 1).Value = "02-Chakkani Raja-Kharaharapriya-Thyagaraja.ogg" AndAlso up.grid(3, 1).Value = "Chakkani Raja", "the tagged .ogg file with its krithi")
+        Check(up.grid(2, 2).Value = "03-two.flac" AndAlso up.grid(1, 2).Value = "--File exists (untagged)--" AndAlso up.grid(3, 2).Value = "--No tag--", "the untagged file; no other file listed")
+        up.grid.CurrentCell = up.grid(0, 2)
         up.Button13.PerformClick()
-        up.ComboBox11.SelectedItem = "Thyagaraja"
-        up.ComboBox12.SelectedItem = "Kharaharapriya"
-        up.ComboBox13.SelectedItem = "Chakkani Raja"
+        up.ComboBox11.SelectedItem = "Muthuswami Dikshitar"
+        Check(up.ComboBox12.Items.Contains("Hamsadhwani"), "the first composer's ragams")
+        up.ComboBox12.SelectedItem = "Hamsadhwani"
+        up.ComboBox13.SelectedItem = "Vatapi Ganapatim"
         Answers.Enqueue(MsgBoxResult.Yes)
         up.Button5.PerformClick()
         WaitForDialog("Do you wish to Refresh the selected track")
-        Check(File.Exists(folder & "/02-Chakkani Raja-Kharaharapriya-Thyagaraja.flac") AndAlso Not File.Exists(folder & "/02-two.flac"), "the file renamed on the server")
-        Check(Sql("SELECT REF_NO FROM tracks WHERE CONCERT_ID = 'C0005' AND TRACK_NO = 2") = 3, "the track row of the chosen krithi")
+        Check(File.Exists(folder & "/03-Vatapi Ganapatim-Hamsadhwani-Muthuswami Dikshitar.flac") AndAlso Not File.Exists(folder & "/03-two.flac"), "the file renamed on the server")
+        Check(Sql("SELECT REF_NO FROM tracks WHERE CONCERT_ID = 'C0005' AND TRACK_NO = 3") = 4, "the track row of the chosen krithi")
     End Sub
 
     Public Sub RenameAndRemoveWorkOnServerFiles()
         ConcertOnServer()
         Dim up = TrackList()
         up.Button13.PerformClick()
-        ClickCell(up.grid, 1, 1)
+        ClickCell(up.grid, 1, 2)
         Answers.Enqueue("Tanam")
         up.Button15.PerformClick()
-        WaitFor("the renamed file", Function() File.Exists(folder & "/02-Tanam.flac"))
-        up.grid.CurrentCell = up.grid(0, 0)
-        Answers.Enqueue(MsgBoxResult.Yes)
-        up.Button3.PerformClick()
-        WaitForDialog("already exist in the server")
-        Check(Not File.Exists(folder & "/01-Nidhi Chala Sukhama-Kalyani-Thyagaraja.mp3") AndAlso up.grid.RowCount = 1, "the file removed from the server and the list")
-        Check(Sql("SELECT COUNT(*) FROM tracks WHERE CONCERT_ID = 'C0005'") = 0, "its track row removed")
+        WaitFor("the renamed file", Function() File.Exists(folder & "/03-Tanam.flac"))
+        ' The renamed file first, the only remaining row last.
+        For Each row In {2, 1, 0}
+            up.grid.CurrentCell = up.grid(0, row)
+            Answers.Enqueue(MsgBoxResult.Yes)
+            up.Button3.PerformClick()
+        Next
+        Check(Shown.Where(Function(s) s.Contains("already exist in the server")).Count() = 3, "each removal asked")
+        Check(Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).SequenceEqual({"notes.txt"}) AndAlso up.grid.RowCount = 0, "the files removed from the server and the list")
+        Check(Sql("SELECT COUNT(*) FROM tracks WHERE CONCERT_ID = 'C0005'") = 0, "their track rows removed")
     End Sub
 
     Public Sub MailTextIsShownAndSaved()

@@ -115,25 +115,41 @@ Public Module UploadTests
         up.grid.CurrentCell = up.grid(0, 1)
         up.Button14.PerformClick()
         Check(up.grid(7, 1).Value = -1 AndAlso up.grid(3, 1).Value = "--No tag--", "the second track untagged")
+        Answers.Enqueue(MsgBoxResult.Yes)
+        up.uploadnow.PerformClick()
+        WaitForDialog("File(s) successfully uploaded in the server!")
+        Check(File.Exists(home & "/upload_test/01-Nidhi Chala Sukhama-Kalyani-Thyagaraja.mp3") AndAlso File.Exists(home & "/upload_test/02-two.flac"), "the files on the server under their new names")
+        Check(Sql("SELECT CONCAT_WS('|', CONCERT_ID, REF_NO, TRACK_NO) FROM tracks WHERE UPLOADER = @0", User) = "C0002|1|1", "the tagged track's row")
+        Shown.Clear()
+        PickTracks(up, New Dictionary(Of String, Integer) From {{"three.mp3", 1000}})
+        up.grid.CurrentCell = up.grid(0, 0)
+        up.Button14.PerformClick()
         Answers.Enqueue(MsgBoxResult.No)
         up.uploadnow.PerformClick()
         WaitForDialog("File(s) successfully uploaded in the server!")
         WaitFor("the concert browser", Function() Forms.browser.Visible)
-        Check(File.Exists(home & "/upload_test/01-Nidhi Chala Sukhama-Kalyani-Thyagaraja.mp3") AndAlso File.Exists(home & "/upload_test/02-two.flac"), "the files on the server under their new names")
-        Check(Sql("SELECT CONCAT_WS('|', CONCERT_ID, REF_NO, TRACK_NO) FROM tracks WHERE UPLOADER = @0", User) = "C0002|1|1", "the tagged track's row")
+        Check(File.Exists(home & "/upload_test/01-three.mp3"), "the second upload of the form on the server")
     End Sub
     ''' <summary>
     ''' Adds a concert in the server folder and lists the local files through Add Track(s).
     ''' </summary>
     Private Function AddTracks(ByVal folder As String, ByVal sizes As Dictionary(Of String, Integer)) As Global.Ralsanex.uploadalbum
         ServerFolder(folder)
+        Dim up = OpenUploadForm()
+        AddConcert(up, "./" & folder)
+        PickTracks(up, sizes)
+        Return up
+    End Function
+
+    ''' <summary>
+    ''' Makes the local files and picks them in the file dialog of Add Track(s).
+    ''' </summary>
+    Private Sub PickTracks(ByVal up As Global.Ralsanex.uploadalbum, ByVal sizes As Dictionary(Of String, Integer))
         Dim local As String = Path.Combine(Path.GetTempPath(), "ralsanex-tracks")
         Directory.CreateDirectory(local)
         For Each track In sizes
             File.WriteAllBytes(Path.Combine(local, track.Key), New Byte(track.Value) {})
         Next
-        Dim up = OpenUploadForm()
-        AddConcert(up, "./" & folder)
         WhenShown("DialogForm") =
             Sub(f)
                 Dim dialog = FieldOf(f, "owner")
@@ -141,8 +157,7 @@ Public Module UploadTests
                 CType(FieldOf(dialog, "openSaveButton"), Button).PerformClick()
             End Sub
         up.Button2.PerformClick()
-        Return up
-    End Function
+    End Sub
 
     Public Sub RenameAndRemoveWorkOnTracksNotYetUploaded()
         Dim up = AddTracks("rename_test", New Dictionary(Of String, Integer) From {{"one.mp3", 1000}, {"two.flac", 1000}, {"three.ogg", 1000}})
