@@ -81,6 +81,7 @@ Partial Public Class uploadalbum
         If vals(7) <> "" Then
             Try
                 DateTimePicker1.Value = Date.Parse(vals(7))
+                CheckBox1.Checked = False
             Catch ex As Exception
                 DateTimePicker1.Enabled = False
                 CheckBox1.Checked = True

@@ -49,7 +49,7 @@ Public Module EditTests
         ConcertOnServer()
         Dim up = EditConcert()
         Check(up.ComboBox1.SelectedItem = "Carnatic" AndAlso up.ComboBox2.SelectedItem = "Vocal" AndAlso up.ComboBox3.SelectedItem = "Artist One" AndAlso up.ComboBox5.SelectedItem = "Sample Violinist", "the lists' values")
-        Check(up.TextBox1.Text = "Music Hall" AndAlso up.TextBox2.Text = "Evening concert" AndAlso up.TextBox3.Text = "Tambura" AndAlso up.DateTimePicker1.Value = New Date(2026, 12, 1), "the text fields and date")
+        Check(up.TextBox1.Text = "Music Hall" AndAlso up.TextBox2.Text = "Evening concert" AndAlso up.TextBox3.Text = "Tambura" AndAlso up.DateTimePicker1.Value = New Date(2026, 12, 1) AndAlso Not up.CheckBox1.Checked AndAlso up.DateTimePicker1.Enabled, "the text fields and date, Unknown unticked")
         Check(up.TextBox4.Text = "./edit_test", "the Upload Folder from the album's address")
         Check(up.Button11.Enabled AndAlso Not up.Button1.Enabled AndAlso Not Forms.browser.Visible, "the form ready to update")
         WaitFor("the editing title", Function() up.Text = "Editing concert - Concert ID: C0005 - Ralsanex Uploader")
@@ -135,7 +135,7 @@ Public Module EditTests
                                  End Sub)
             End Sub
         up.Button10.PerformClick()
-        Check(text.Contains("http://www.concertarchive.example/" & User & "/edit_test/") AndAlso text.Contains("Concert ID: C0005") AndAlso text.Contains("Venue: Music Hall"), "the concert's details")
+        Check(text.Contains("http://www.concertarchive.example/" & User & "/edit_test/") AndAlso text.Contains("Concert ID: C0005") AndAlso text.Contains("Venue: Music Hall") AndAlso text.Contains("Concert Date: " & New Date(2026, 12, 1).ToLongDateString & vbCrLf), "the concert's details")
         Check(text.Contains("01. Nidhi Chala Sukhama" & vbCrLf & "Ragam: Kalyani, Composer: Thyagaraja"), "the tagged track")
         Check(File.ReadAllText(saved) = text, "the text saved")
     End Sub
