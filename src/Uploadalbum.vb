@@ -42,7 +42,7 @@ Partial Public Class uploadalbum
     Private WithEvents tmr As New System.Windows.Forms.Timer
     Private WithEvents sftp As Tamir.SharpSsh.Sftp
     Dim conn As New MySqlConnection
-    Dim constr As String = "server=" & My.Settings.host & ";uid=DB_USER;pwd=DB_PASSWORD;database=concerts_db"
+    Dim constr As String = "server=" & My.Settings.host & ";uid=" & My.Settings.dbuser & ";pwd=" & My.Settings.dbpassword & ";database=concerts_db"
 
     ''' <summary>
     ''' The krithi list that waitform keeps in the db folder, one "refno-composer-ragam-kriti" a line.
@@ -117,7 +117,7 @@ Partial Public Class uploadalbum
         Catch ex As Exception
             MsgBox(ex.Source & " " & ex.Message)
             Me.Refresh()
-            reader.Close()
+            If reader IsNot Nothing Then reader.Close()
             dbconn(0)
         End Try
         Me.Cursor = Cursors.Arrow
@@ -225,7 +225,7 @@ Partial Public Class uploadalbum
     Public Sub dbconn(ByVal act As Integer)
         Try
             If act = 0 Then
-                If Not reader.IsClosed Then reader.Close()
+                If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
                 conn.Close()
 
             Else

@@ -37,7 +37,7 @@ Public Class browser
     Dim usr, pwd As String
     Dim curract As String
     Dim host As String = My.Settings.host
-    Dim constr As String = "server=" & My.Settings.host & ";uid=DB_USER;pwd=DB_PASSWORD;database=concerts_db"
+    Dim constr As String = "server=" & My.Settings.host & ";uid=" & My.Settings.dbuser & ";pwd=" & My.Settings.dbpassword & ";database=concerts_db"
 
     ''' <summary>
     ''' The login form is only hidden, so closing this form ends the whole application.
@@ -147,6 +147,10 @@ Public Class browser
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        If grid.CurrentRow Is Nothing Then
+            MsgBox("Select a concert and then click on delete button...")
+            Exit Sub
+        End If
         delgridindex = grid.CurrentRow.Index
         If MsgBox("Are you sure you want to delete the following album?" & vbCr & vbCr & "Concert ID: " & grid.Item(1, grid.CurrentRow.Index).Value & vbCr & "Type: " & grid.Item(2, grid.CurrentRow.Index).Value & vbCr & "Category: " & grid.Item(3, grid.CurrentRow.Index).Value & vbCr & "Artist: " & grid.Item(4, grid.CurrentRow.Index).Value & vbCr & vbCr & "If you wish to delete the tracks of this album selectively, please click on 'Edit the selected concert'." & vbCr & vbCr & "THIS ACTION CANNOT BE REVERESED!" & vbCr, MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
@@ -311,6 +315,7 @@ Public Class browser
                     bg.ReportProgress(50)
                 Catch ex As Tamir.SharpSsh.jsch.JSchException
                     MsgBox("Unable to delete the files/folder!" & Chr(13) & "Please try again later or contact server administrator" & Chr(13) & ex.Message, MsgBoxStyle.Critical)
+                    err = True
                     Exit Sub
                 End Try
 
@@ -330,7 +335,7 @@ Public Class browser
                 reader = cmd.ExecuteReader
                 rows = reader.RecordsAffected
                 If rows < 1 Then
-                    status.Text = "Unable to delete the track entries from database!"
+                    Invoke(Sub() status.Text = "Unable to delete the track entries from database!")
                 End If
                 reader.Close()
                 bg.ReportProgress(75)
@@ -340,13 +345,15 @@ Public Class browser
                 reader = cmd.ExecuteReader
                 rows = reader.RecordsAffected
                 If rows < 1 Then
-                    status.Text = "Unable to delete the album entry from database!"
+                    Invoke(Sub() status.Text = "Unable to delete the album entry from database!")
                 End If
                 reader.Close()
+                conn.Close()
                 bg.ReportProgress(100)
             Catch ex As MySqlException
                 MsgBox("Unable to delete the database entries!" & Chr(13) & "Please try again later or contact server administrator" & Chr(13) & ex.Message, MsgBoxStyle.Critical)
-                ProgressBar1.Value = 0
+                conn.Close()
+                Invoke(Sub() ProgressBar1.Value = 0)
                 err = True
                 Exit Sub
             End Try
@@ -401,19 +408,22 @@ Public Class browser
                 Me.BringToFront()
             Else
                 status.Text = "Network error while trying to retirve album list. Please click 'Refresh Concert Listing' button."
+                templist.Clear()
                 conn.Close()
                 err = False
                 Me.BringToFront()
             End If
             ProgressBar1.Value = 0
         ElseIf curract = "delete" Then
-            If err = False Then
+            ' An exception that the worker did not catch fails the delete too.
+            If err = False And e.Error Is Nothing Then
                 status.Text = "Successfully deleted the Concert ID: " & grid.Item(1, delgridindex).Value & "."
                 ' Removes the row by the index captured before the worker started.
                 grid.Rows.RemoveAt(delgridindex)
                 ProgressBar1.Value = 0
             Else
                 status.Text = "An error occured while trying to delete the Concert ID: " & grid.Item(1, delgridindex).Value & ". Please try again later."
+                err = False
             End If
 
         End If
@@ -467,16 +477,16 @@ Public Class browser
             Next
             For Each r As DataGridViewRow In grid.Rows
                 If searchcat.SelectedIndex = 0 Then
-                    ' The search text is used as a regular expression, so characters such as "."
-                    ' or "(" act as pattern syntax. "All Fields" checks columns 1 to 5, and the
-                    ' row number column is never searched.
-                    If (Not (Regex.IsMatch(r.Cells(1).Value, TextBox1.Text, RegexOptions.IgnoreCase)) And Not (Regex.IsMatch(r.Cells(2).Value, TextBox1.Text, RegexOptions.IgnoreCase)) And Not (Regex.IsMatch(r.Cells(3).Value, TextBox1.Text, RegexOptions.IgnoreCase)) And Not (Regex.IsMatch(r.Cells(4).Value, TextBox1.Text, RegexOptions.IgnoreCase)) And Not (Regex.IsMatch(r.Cells(5).Value, TextBox1.Text, RegexOptions.IgnoreCase))) Then
+                    ' The search text is matched as plain text, so characters such as "." or "("
+                    ' match themselves. "All Fields" checks columns 1 to 5, and the row number
+                    ' column is never searched.
+                    If (Not (Regex.IsMatch(r.Cells(1).Value, Regex.Escape(TextBox1.Text), RegexOptions.IgnoreCase)) And Not (Regex.IsMatch(r.Cells(2).Value, Regex.Escape(TextBox1.Text), RegexOptions.IgnoreCase)) And Not (Regex.IsMatch(r.Cells(3).Value, Regex.Escape(TextBox1.Text), RegexOptions.IgnoreCase)) And Not (Regex.IsMatch(r.Cells(4).Value, Regex.Escape(TextBox1.Text), RegexOptions.IgnoreCase)) And Not (Regex.IsMatch(r.Cells(5).Value, Regex.Escape(TextBox1.Text), RegexOptions.IgnoreCase))) Then
                         r.Visible = False
                         newrowcount = newrowcount - 1
                     End If
                 Else
                     ' searchcat indexes 1 to 5 line up with grid columns 1 to 5.
-                    If (Not (Regex.IsMatch(r.Cells(searchcat.SelectedIndex).Value, TextBox1.Text, RegexOptions.IgnoreCase))) Then
+                    If (Not (Regex.IsMatch(r.Cells(searchcat.SelectedIndex).Value, Regex.Escape(TextBox1.Text), RegexOptions.IgnoreCase))) Then
                         r.Visible = False
                         newrowcount = newrowcount - 1
                     End If

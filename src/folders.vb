@@ -26,7 +26,7 @@ Public Class folders
     End Sub
     ''' <summary>
     ''' The first tick is skipped, so the listing starts only after the form has shown. The timer
-    ''' stays on and retries every tick until a pass finishes without an exception.
+    ''' stops after the first pass; one that throws shows its reason once.
     ''' </summary>
     Private Sub tmr_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmr.Tick
         If i > 0 Then
@@ -35,6 +35,7 @@ Public Class folders
                 tree.SelectedNode.Expand()
                 tmr.Enabled = False
             Catch ex As Exception
+                tmr.Enabled = False
                 MsgBox(ex.Source & ex.Message)
                 Me.Update()
             End Try
@@ -72,6 +73,7 @@ Public Class folders
             Me.Update()
             Return True
         Catch ex As SharpSsh.jsch.SftpException
+            sftp.Close()
             MsgBox("An error occured while trying to connect to the server." _
             + vbCr + vbCr + "Reason:" + ex.message)
                 Me.Update()
@@ -82,12 +84,12 @@ Public Class folders
         If e.KeyData = 13 Then
 
             ' A path is recorded once listed, so pressing Enter again does not add duplicate
-            ' children.
+            ' children; one whose listing failed can be listed again.
             If dirs.Contains(tree.SelectedNode.FullPath) = False Then
                 dirs.Add(tree.SelectedNode.FullPath)
                 ' The root node is "." and PathSeparator is "/". For "live" under "music", the
                 ' request is "././music/live".
-                getdirs("./" & tree.SelectedNode.FullPath, tree.SelectedNode.Index)
+                If Not getdirs("./" & tree.SelectedNode.FullPath, tree.SelectedNode.Index) Then dirs.Remove(tree.SelectedNode.FullPath)
                 tree.SelectedNode.TreeView.Sort()
                 tree.SelectedNode.Expand()
             End If
@@ -97,7 +99,7 @@ Public Class folders
     Private Sub tree_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tree.NodeMouseDoubleClick
         If dirs.Contains(tree.SelectedNode.FullPath) = False Then
             dirs.Add(tree.SelectedNode.FullPath)
-            getdirs("./" & tree.SelectedNode.FullPath, tree.SelectedNode.Index)
+            If Not getdirs("./" & tree.SelectedNode.FullPath, tree.SelectedNode.Index) Then dirs.Remove(tree.SelectedNode.FullPath)
             tree.SelectedNode.Expand()
         End If
     End Sub
@@ -110,6 +112,8 @@ Public Class folders
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim nfdr As String
         nfdr = InputBox("Enter the name of the new folder. Please wait for a while till the new folder is listed in folder listing.", "New folder in " + tree.SelectedNode.FullPath, "New Folder")
+        ' Cancel gives an empty name: no folder is made.
+        If nfdr = "" Then Exit Sub
         ' Each run of these characters becomes one underscore, so "My  New Folder" gives
         ' "My_New_Folder".
         nfdr = Regex.Replace(nfdr, illegalfilename, "_")

@@ -7,7 +7,7 @@ Public Class login
     Dim err As Boolean = False
     Dim errtext As String
     Dim host As String = My.Settings.host
-    Dim constr As String = "server=" & My.Settings.host & ";uid=DB_USER;pwd=DB_PASSWORD;database=concerts_db"
+    Dim constr As String = "server=" & My.Settings.host & ";uid=" & My.Settings.dbuser & ";pwd=" & My.Settings.dbpassword & ";database=concerts_db"
     Dim reader As MySqlDataReader
 
     Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK.Click
@@ -115,9 +115,10 @@ Public Class login
                 Exit Sub
             End If
         Catch ex As Exception
+            conn.Close()
+            errtext = ex.Message
             bg.ReportProgress(-2)
             err = True
-            errtext = ex.Message
             Exit Sub
         End Try
         bg.ReportProgress(100)

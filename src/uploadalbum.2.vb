@@ -30,7 +30,7 @@ Partial Public Class uploadalbum
     Dim uploader, fullname, file, schedule As String
 
     Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
-        If grid.Item(1, grid.CurrentRow.Index).Value = "File exists in server" And Not updatetrack Then
+        If grid.CurrentRow IsNot Nothing AndAlso grid.Item(1, grid.CurrentRow.Index).Value = "File exists in server" And Not updatetrack Then
             MsgBox("If you are trying to re-tag an existing file, please click on 'Update Track' button.", MsgBoxStyle.Exclamation)
             Me.Refresh()
         ElseIf grid.SelectedRows.Count < 1 Then
@@ -64,8 +64,8 @@ Partial Public Class uploadalbum
                         success = trackentry(1, grid.CurrentRow.Index)
                     End If
 
-                    If Not renamefile(grid.Item(2, i).Value, grid.Item(0, i).Value & "-" & grid.Item(3, i).Value & "-" & grid.Item(4, i).Value & "-" & grid.Item(5, i).Value _
-                                      & Path.GetExtension(grid.Item(2, i).Value)) Or Not success Then
+                    If Not success OrElse Not renamefile(grid.Item(2, i).Value, grid.Item(0, i).Value & "-" & grid.Item(3, i).Value & "-" & grid.Item(4, i).Value & "-" & grid.Item(5, i).Value _
+                                      & Path.GetExtension(grid.Item(2, i).Value)) Then
                         MsgBox("Error while trying to Refresh details! Please try again...", MsgBoxStyle.Critical)
                         Me.Refresh()
                         reader.Close()
@@ -134,7 +134,7 @@ Partial Public Class uploadalbum
         Dim max As Integer = 0
         Dim msave As Object
         msave = savedata()
-        If Not msave = "False" Then
+        If msave IsNot Nothing AndAlso msave <> "False" Then
             Button1.Enabled = False
             status.Text = "Saving concert details into the server..."
             Me.Refresh()
@@ -169,6 +169,9 @@ Partial Public Class uploadalbum
                 cmd.Parameters.AddWithValue("@url", urlx)
                 cmd.Parameters.AddWithValue("@dtadded", dtadded)
                 cmd.Parameters.AddWithValue("@user", fullname)
+                For i As Integer = 0 To datalist.Length - 1
+                    cmd.Parameters.AddWithValue("@d" & i, If(datalist(i), ""))
+                Next
                 reader = cmd.ExecuteReader
                 If reader.RecordsAffected = 1 Then
                     status.Text = "Concert details saved."
@@ -187,6 +190,7 @@ Partial Public Class uploadalbum
                 Else
                     MsgBox("Album addition unsuccessful")
                     Me.Refresh()
+                    Button1.Enabled = True
                 End If
                 reader.Close()
                 dbconn(0)
@@ -194,7 +198,10 @@ Partial Public Class uploadalbum
                 MsgBox("Error while trying to add album to database. Please send the below given message to admin for further details." & vbCr & "'" & ex.Message & "'", MsgBoxStyle.Critical)
                 Me.Refresh()
                 dbconn(0)
+                Button1.Enabled = True
             End Try
+            ' A failed addition leaves the form as it was, to be tried again.
+            If Button1.Enabled Then Exit Sub
             GroupBox1.Enabled = False
             GroupBox2.Enabled = True
         End If
@@ -230,6 +237,8 @@ Partial Public Class uploadalbum
         Catch ex As Exception
             MsgBox("An error occured while trying to connect to the server." & vbCr & vbCr & "Reason:" & ex.Message, MsgBoxStyle.Critical)
             Me.Refresh()
+            Panel1.Enabled = True
+            Exit Sub
         End Try
         status.Text = "Authenticated..."
         Me.Refresh()

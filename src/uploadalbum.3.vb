@@ -70,8 +70,8 @@ Partial Public Class uploadalbum
                     ComboBox3.Items.Add(newamt)
                     ComboBox3.SelectedItem = newamt
                     Try
-                        System.IO.File.AppendAllText(file & "main_artist1", newamt)
-                        System.IO.File.AppendAllText(file & "main_artist2", newamt)
+                        System.IO.File.AppendAllText(file & "main_artist1", newamt & vbCrLf)
+                        System.IO.File.AppendAllText(file & "main_artist2", newamt & vbCrLf)
                     Catch e As Exception
                         MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                         Exit Function
@@ -104,8 +104,8 @@ Partial Public Class uploadalbum
                     ComboBox4.Items.Add(newamt)
                     ComboBox4.SelectedItem = newamt
                     Try
-                        System.IO.File.AppendAllText(file & "main_artist1", newamt)
-                        System.IO.File.AppendAllText(file & "main_artist2", newamt)
+                        System.IO.File.AppendAllText(file & "main_artist1", newamt & vbCrLf)
+                        System.IO.File.AppendAllText(file & "main_artist2", newamt & vbCrLf)
                     Catch e As Exception
                         MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                         Exit Function
@@ -127,7 +127,7 @@ Partial Public Class uploadalbum
                     ComboBox5.Items.Add(newamt)
                     ComboBox5.SelectedItem = newamt
                     Try
-                        System.IO.File.AppendAllText(file & "violin", newamt)
+                        System.IO.File.AppendAllText(file & "violin", newamt & vbCrLf)
                     Catch e As Exception
                         MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                         Exit Function
@@ -149,7 +149,7 @@ Partial Public Class uploadalbum
                     ComboBox6.Items.Add(newamt)
                     ComboBox6.SelectedItem = newamt
                     Try
-                        System.IO.File.AppendAllText(file & "mrudangam", newamt)
+                        System.IO.File.AppendAllText(file & "mrudangam", newamt & vbCrLf)
                     Catch e As Exception
                         MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                         Exit Function
@@ -171,7 +171,7 @@ Partial Public Class uploadalbum
                     ComboBox7.Items.Add(newamt)
                     ComboBox7.SelectedItem = newamt
                     Try
-                        System.IO.File.AppendAllText(file & "ghatam", newamt)
+                        System.IO.File.AppendAllText(file & "ghatam", newamt & vbCrLf)
                     Catch e As Exception
                         MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                         Exit Function
@@ -193,7 +193,7 @@ Partial Public Class uploadalbum
                     ComboBox8.Items.Add(newamt)
                     ComboBox8.SelectedItem = newamt
                     Try
-                        System.IO.File.AppendAllText(file & "kanjira", newamt)
+                        System.IO.File.AppendAllText(file & "kanjira", newamt & vbCrLf)
                     Catch e As Exception
                         MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                         Exit Function
@@ -205,7 +205,7 @@ Partial Public Class uploadalbum
         End If
         If Trim(ComboBox9.SelectedItem) <> "" And ComboBox9.SelectedIndex > 0 Then
             If ComboBox9.SelectedIndex = 1 Then
-                Dim newamt As String = newartist("Morsing Artist", ComboBox8)
+                Dim newamt As String = newartist("Morsing Artist", ComboBox9)
                 If Trim(newamt) = "" Then
                     MsgBox("'Morsing Artist' name must be specified if unavailable in the list. This is an optional field." & _
                     "Unable to add album to database. Please try again after selecting 'Morsing Artist'", MsgBoxStyle.Critical)
@@ -215,7 +215,7 @@ Partial Public Class uploadalbum
                     ComboBox9.Items.Add(newamt)
                     ComboBox9.SelectedItem = newamt
                     Try
-                        System.IO.File.AppendAllText(file & "morsing", newamt)
+                        System.IO.File.AppendAllText(file & "morsing", newamt & vbCrLf)
                     Catch e As Exception
                         MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                         Exit Function
@@ -236,8 +236,9 @@ Partial Public Class uploadalbum
             Case "Mixed"
                 datalist(13) = "M"
         End Select
+        ' One parameter a value, "@d0" to "@d13", which the caller binds to datalist.
         For i As Integer = 0 To datalist.Length - 1
-            returnval = returnval & "'" & datalist(i) & "'"
+            returnval = returnval & "@d" & i
             If i < datalist.Length - 1 Then
                 returnval = returnval & ","
             End If
@@ -309,7 +310,7 @@ Partial Public Class uploadalbum
         Else
             row2 = row + 1
         End If
-        Do While col < 7
+        Do While col < 8
             buffer(col) = grid.Item(col, row).Value
             ids(col) = grid.Item(col, row2).Value
             col = col + 1

@@ -21,13 +21,12 @@ Partial Public Class uploadalbum
 
     Public Sub edit(ByVal concertid As String)
 
+        ' A repeat call changes neither the ID that Button10_Click puts in the message nor the status.
+        If startedit = True Then Exit Sub
+
         Me.status.Text = "Loading album details of Concert ID: " & concertid & ". Please wait... Application may become non-responsive..."
 
         conid = concertid
-
-        ' conid is set before this guard. A repeat call still changes the ID that Button10_Click
-        ' puts in the message, but it does not reload the fields.
-        If startedit = True Then Exit Sub
 
         startedit = True
 

@@ -42,8 +42,8 @@ Partial Public Class uploadalbum
                 Try
                     ' A new main artist goes into both main-artist files so it can be picked for
                     ' either slot later.
-                    IO.File.AppendAllText(file & "main_artist1", nartist)
-                    IO.File.AppendAllText(file & "main_artist2", nartist)
+                    IO.File.AppendAllText(file & "main_artist1", nartist & vbCrLf)
+                    IO.File.AppendAllText(file & "main_artist2", nartist & vbCrLf)
                 Catch ex As Exception
                     MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                     Exit Sub
@@ -60,8 +60,8 @@ Partial Public Class uploadalbum
                 ComboBox4.Items.Add(nartist)
                 ComboBox4.SelectedItem = nartist
                 Try
-                    IO.File.AppendAllText(file & "main_artist1", nartist)
-                    IO.File.AppendAllText(file & "main_artist2", nartist)
+                    IO.File.AppendAllText(file & "main_artist1", nartist & vbCrLf)
+                    IO.File.AppendAllText(file & "main_artist2", nartist & vbCrLf)
                 Catch ex As Exception
                     MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                     Exit Sub
@@ -78,7 +78,7 @@ Partial Public Class uploadalbum
                 ComboBox5.Items.Add(nartist)
                 ComboBox5.SelectedItem = nartist
                 Try
-                    IO.File.AppendAllText(file & "violin", nartist)
+                    IO.File.AppendAllText(file & "violin", nartist & vbCrLf)
                 Catch ex As Exception
                     MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                     Exit Sub
@@ -95,7 +95,7 @@ Partial Public Class uploadalbum
                 ComboBox6.Items.Add(nartist)
                 ComboBox6.SelectedItem = nartist
                 Try
-                    IO.File.AppendAllText(file & "mrudangam", nartist)
+                    IO.File.AppendAllText(file & "mrudangam", nartist & vbCrLf)
                 Catch ex As Exception
                     MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                     Exit Sub
@@ -112,7 +112,7 @@ Partial Public Class uploadalbum
                 ComboBox7.Items.Add(nartist)
                 ComboBox7.SelectedItem = nartist
                 Try
-                    IO.File.AppendAllText(file & "ghatam", nartist)
+                    IO.File.AppendAllText(file & "ghatam", nartist & vbCrLf)
                 Catch ex As Exception
                     MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                     Exit Sub
@@ -129,7 +129,7 @@ Partial Public Class uploadalbum
                 ComboBox8.Items.Add(nartist)
                 ComboBox8.SelectedItem = nartist
                 Try
-                    IO.File.AppendAllText(file & "kanjira", nartist)
+                    IO.File.AppendAllText(file & "kanjira", nartist & vbCrLf)
                 Catch ex As Exception
                     MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                     Exit Sub
@@ -146,7 +146,7 @@ Partial Public Class uploadalbum
                 ComboBox9.Items.Add(nartist)
                 ComboBox9.SelectedItem = nartist
                 Try
-                    IO.File.AppendAllText(file & "morsing", nartist)
+                    IO.File.AppendAllText(file & "morsing", nartist & vbCrLf)
                 Catch ex As Exception
                     MsgBox("Error trying to add the new artist", MsgBoxStyle.Critical)
                     Exit Sub
@@ -403,7 +403,6 @@ Partial Public Class uploadalbum
                     sftp.Cancel()
                     e.Cancel = True
                     abort = False
-                    Button4.Text = "Up&load Track(s)"
                     MsgBox("Upload aborted! Please click on 'Upload Track(s)' button to resume.", MsgBoxStyle.Exclamation)
                     Exit Sub
                 End If

@@ -76,6 +76,11 @@ Partial Public Class uploadalbum
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bg.RunWorkerCompleted
         Select Case curract
             Case "sftp"
+                ' An aborted run gives the button back for a resume.
+                If e.Cancelled Then
+                    Button4.Text = "Up&load Track(s)"
+                    Exit Sub
+                End If
                 ' On failure the row is not removed, so the failed track stays first in the grid.
                 If e.Result = False Then
                     MsgBox("There was an error while uploading last track. Uploading has been aborted.", MsgBoxStyle.Exclamation)
@@ -210,10 +215,11 @@ Partial Public Class uploadalbum
         Dim nda As String
         If grid.Item(7, c).Value < 0 Or CStr(grid.Item(7, c).Value) = "" Then
             newn = ""
-            nda = "[\:""*?<>|\r\n\s]+^[0-9]+-"
+            nda = "[\:""*?<>|\r\n\s]+|^[0-9]+-"
             newn = InputBox("Specify a new name for the file (without extension).")
             newn = Regex.Replace(newn, nda, "_")
-            If MsgBox("Are you sure you want to rename " & grid.Item(2, c).Value & " to " & newn & "?") = MsgBoxResult.Ok Then
+            ' Cancel gives an empty name, which renames nothing.
+            If newn <> "" AndAlso MsgBox("Are you sure you want to rename " & grid.Item(2, c).Value & " to " & newn & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 ' A track not yet uploaded only changes its target name in column 1. A file
                 ' already on the server is renamed, and column 2 then holds its new name.
                 If grid.Item(2, c).Value = "--To be uploaded--" Then
@@ -262,7 +268,8 @@ Partial Public Class uploadalbum
         If Button4.Text = "Up&load Track(s)" Then
             startupload(False)
             sch = False
-            Button4.Text = "&Abort Upload"
+            ' Only an upload that started can be aborted.
+            If bg.IsBusy Then Button4.Text = "&Abort Upload"
         Else
             Dim result As New MsgBoxResult
             result = MsgBox("Do you want to cancel uploading? You can resume later from the current track you are uploading.", vbQuestion + MsgBoxStyle.YesNo)
@@ -293,12 +300,10 @@ Partial Public Class uploadalbum
         name = Regex.Replace(name, nda, "")
         nda = "\s+"
         name = Regex.Replace(name, nda, " ")
-        Dim n As String
         Dim j As Integer
-        n = combo.Items.ToString()
-        For j = 0 To n.Length - 1
-            If String.CompareOrdinal(CStr(n.Chars(j)), name) = 0 And String.Compare(CStr(n.Chars(j)), name, True) = 0 Then
-                MsgBox("The artist name" & CStr(n.Chars(j)) & " already exists!!!", MsgBoxStyle.Exclamation)
+        For j = 0 To combo.Items.Count - 1
+            If String.CompareOrdinal(CStr(combo.Items(j)), name) = 0 And String.Compare(CStr(combo.Items(j)), name, True) = 0 Then
+                MsgBox("The artist name " & CStr(combo.Items(j)) & " already exists!!!", MsgBoxStyle.Exclamation)
                 Exit Function
             End If
         Next

@@ -84,7 +84,7 @@ Public Module BrowserTests
     End Sub
 
     Public Sub SearchFindsInAllFieldsOrOneColumn()
-        SetAlbums({"C0001", "Carnatic", "Vocal", "Artist One", "one"}, {"H0001", "Hindustani", "Instrumental", "Artist Two", "two"})
+        SetAlbums({"C0001", "Carnatic", "Vocal", "Artist One", "one"}, {"H0001", "Hindustani", "Instrumental", "Artist Two (Duo)", "two"})
         OpenBrowser()
         Dim browser = Forms.browser
         browser.searchcat.SelectedIndex = 0
@@ -93,6 +93,9 @@ Public Module BrowserTests
         browser.searchcat.SelectedIndex = 2
         Search("carnatic", True)
         WaitFor("a match in the Type column only", Function() GridColumn(1).SequenceEqual({"C0001"}))
+        browser.searchcat.SelectedIndex = 4
+        Search("(duo")
+        WaitFor("a bracket matched as it stands", Function() GridColumn(1).SequenceEqual({"H0001"}))
         Search("vocal")
         WaitForDialog("Your search returned no matches")
         Check(browser.TextBox1.Text = "Search Box", "the placeholder back")

@@ -27,6 +27,8 @@ Public Module EditTests
         Forms.browser.grid.CurrentCell = Forms.browser.grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(1).Value = "C0005").Cells(1)
         Forms.browser.Button1.PerformClick()
         WaitFor("the concert loaded", Function() Forms.uploadalbum.Label16.Text = "Concert ID: C0005")
+        ' The form's own timer titles it, and hides the browser, shortly after it loads.
+        WaitFor("the editing title", Function() Forms.uploadalbum.Text = "Editing concert - Concert ID: C0005 - Ralsanex Uploader")
         Return Forms.uploadalbum
     End Function
 
@@ -52,7 +54,6 @@ Public Module EditTests
         Check(up.TextBox1.Text = "Music Hall" AndAlso up.TextBox2.Text = "Evening concert" AndAlso up.TextBox3.Text = "Tambura" AndAlso up.DateTimePicker1.Value = New Date(2026, 12, 1) AndAlso Not up.CheckBox1.Checked AndAlso up.DateTimePicker1.Enabled, "the text fields and date, Unknown unticked")
         Check(up.TextBox4.Text = "./edit_test", "the Upload Folder from the album's address")
         Check(up.Button11.Enabled AndAlso Not up.Button1.Enabled AndAlso Not Forms.browser.Visible, "the form ready to update")
-        WaitFor("the editing title", Function() up.Text = "Editing concert - Concert ID: C0005 - Ralsanex Uploader")
     End Sub
 
     Public Sub UpdateSavesOnlyTheChangedFieldsAfterItsConfirmation()
@@ -97,11 +98,15 @@ Public Module EditTests
         Dim up = TrackList()
         up.Button13.PerformClick()
         ClickCell(up.grid, 1, 2)
-        Answers.Enqueue("Tanam")
+        Answers.Enqueue("")
         up.Button15.PerformClick()
-        WaitFor("the renamed file", Function() File.Exists(folder & "/03-Tanam.flac"))
-        ' The renamed file first, the only remaining row last.
-        For Each row In {2, 1, 0}
+        Check(Not Shown.Any(Function(s) s.Contains("Are you sure you want to rename")) AndAlso File.Exists(folder & "/03-two.flac"), "Cancel renaming nothing")
+        Answers.Enqueue("Ragam Tanam")
+        Answers.Enqueue(MsgBoxResult.Yes)
+        up.Button15.PerformClick()
+        WaitFor("the renamed file", Function() File.Exists(folder & "/03-Ragam_Tanam.flac"))
+        ' The renamed file first, then the first row of two, then the only remaining row.
+        For Each row In {2, 0, 0}
             up.grid.CurrentCell = up.grid(0, row)
             Answers.Enqueue(MsgBoxResult.Yes)
             up.Button3.PerformClick()
@@ -159,14 +164,28 @@ Public Module EditTests
 
     Public Sub DeleteRemovesTheAudioFilesTheRowsAndTheGridRow()
         ConcertOnServer()
+        Sql("INSERT INTO albums (UPLOADER, CONCERT_ID, ALBUM_URL, DT_ADDED) VALUES (@0, 'C0006', @1, '2026-11-30')", User, "http://www.concertarchive.example/" & User & "/edit_test")
         OpenBrowser()
         Dim browser = Forms.browser
-        browser.grid.CurrentCell = browser.grid(1, 0)
-        Answers.Enqueue(MsgBoxResult.Yes)
-        browser.Button4.PerformClick()
-        WaitFor("the delete to end", Function() browser.status.Text.StartsWith("Successfully deleted the Concert ID: C0005"))
+        Dim delete = Sub(concert As String, outcome As String)
+                         browser.grid.CurrentCell = browser.grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(1).Value = concert).Cells(1)
+                         Answers.Enqueue(MsgBoxResult.Yes)
+                         browser.Button4.PerformClick()
+                         WaitFor("the delete to end", Function() browser.Button4.Enabled)
+                         Check(browser.status.Text.StartsWith(outcome & concert), outcome & concert & ", not: " & browser.status.Text)
+                     End Sub
+        ' A server that can't be reached: nothing deleted.
+        SetFieldOf(browser, "host", "127.0.0.2")
+        delete("C0005", "An error occured while trying to delete the Concert ID: ")
+        Check(Directory.GetFiles(folder).Length = 4 AndAlso Sql("SELECT COUNT(*) FROM tracks WHERE UPLOADER = @0", User) = 2 AndAlso browser.grid.RowCount = 2, "nothing deleted")
+        SetFieldOf(browser, "host", "127.0.0.1")
+        delete("C0005", "Successfully deleted the Concert ID: ")
         Check(Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).SequenceEqual({"notes.txt"}), "only the audio files removed")
+        ' A concert with no track rows.
+        delete("C0006", "Successfully deleted the Concert ID: ")
         Check(Sql("SELECT COUNT(*) FROM albums WHERE UPLOADER = @0", User) = 0 AndAlso Sql("SELECT COUNT(*) FROM tracks WHERE UPLOADER = @0", User) = 0, "the album and track rows removed")
-        Check(browser.grid.RowCount = 0, "the grid row removed")
+        Check(browser.grid.RowCount = 0, "the grid rows removed")
+        browser.Button4.PerformClick()
+        WaitForDialog("Select a concert and then click on delete button")
     End Sub
 End Module

@@ -186,4 +186,11 @@ Public Module Reach
         End While
         Throw New MissingFieldException(owner.GetType().Name, name)
     End Function
+
+    ''' <summary>
+    ''' Sets a private field of a form, such as a setting that the form read when it was made.
+    ''' </summary>
+    Public Sub SetFieldOf(ByVal owner As Object, ByVal name As String, ByVal value As Object)
+        owner.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(owner, value)
+    End Sub
 End Module

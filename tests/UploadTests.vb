@@ -61,37 +61,77 @@ Public Module UploadTests
         up.Button1.PerformClick()
         WaitForDialog("Please select the folder in which you want to upload. It is mandatory.")
         Check(Sql("SELECT COUNT(*) FROM albums WHERE UPLOADER = @0", User) = 1, "no album stored yet")
-        up.TextBox1.Text = "Music Hall"
+        up.TextBox1.Text = "Rasika's Hall"
         AddConcert(up, "./concertone")
         Check(up.Label16.Text = "Concert ID: C0002", "the next concert ID of this uploader")
         Check(Sql("SELECT CONCAT_WS('|', CONCERT_TYPE, CONCERT_CATEGORY, VENUE, MAIN_ARTIST1, ALBUM_URL, USER) FROM albums WHERE UPLOADER = @0 AND CONCERT_ID = 'C0002'", User) =
-              "Carnatic|Vocal|Music Hall|Artist One|http://www.concertarchive.example/" & User & "/concertone|Demo User", "the album row")
+              "Carnatic|Vocal|Rasika's Hall|Artist One|http://www.concertarchive.example/" & User & "/concertone|Demo User", "the album row")
         Check(up.GroupBox2.Enabled AndAlso Not up.GroupBox1.Enabled, "the track list open")
     End Sub
 
     Public Sub NewArtistIsFilteredAndAddedToItsList()
         Dim up = OpenUploadForm()
+        up.ComboBox1.SelectedItem = "Carnatic"
+        up.ComboBox2.SelectedItem = "Vocal"
         up.ComboBox3.SelectedIndex = 1
         Answers.Enqueue(MsgBoxResult.Ok)
+        Answers.Enqueue("Artist One")
+        up.Button1.PerformClick()
+        WaitForDialog("The artist name Artist One already exists!!!")
+        Check(Shown.Last().Contains("'Main Artist 1' name must be specified") AndAlso up.Button1.Enabled AndAlso Sql("SELECT COUNT(*) FROM albums WHERE UPLOADER = @0", User) = 1, "a name of the list refused, nothing stored")
+        up.ComboBox4.SelectedIndex = 1
+        Answers.Enqueue(MsgBoxResult.Ok)
         Answers.Enqueue("J.S.  Bach-")
+        Answers.Enqueue(MsgBoxResult.Yes)
+        Answers.Enqueue("Second Artist")
         Answers.Enqueue(MsgBoxResult.Yes)
         Answers.Enqueue(MsgBoxResult.Ok)
         AddConcert(up, "./concertone", False)
         Check(Shown.Any(Function(s) s.Contains("NOTE: You are about to enter a new artist name")), "the guidelines shown")
-        Check(Sql("SELECT MAIN_ARTIST1 FROM albums WHERE UPLOADER = @0 AND CONCERT_ID = 'C0002'", User) = "JS Bach", "the filtered name stored")
+        Check(Sql("SELECT CONCAT_WS('|', MAIN_ARTIST1, MAIN_ARTIST2) FROM albums WHERE UPLOADER = @0 AND CONCERT_ID = 'C0002'", User) = "JS Bach|Second Artist", "the filtered names stored")
         Check(up.ComboBox3.Items.Contains("JS Bach"), "the name in the list")
-        Check(File.ReadAllText(Global.Ralsanex.waitform.listfile("main_artist1")).Contains("JS Bach"), "the name in its local list file")
+        Dim lines As String() = File.ReadAllLines(Global.Ralsanex.waitform.listfile("main_artist1"))
+        Check(lines.Contains("JS Bach") AndAlso lines.Contains("Second Artist"), "each name a line of its local list file")
     End Sub
 
+    ''' <summary>
+    ''' Double-clicks the folder of that name under the home folder with the mouse, through X.
+    ''' </summary>
+    Private Function DoubleClick(ByVal tree As TreeView, ByVal name As String) As TreeNode
+        Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = name)
+        Dim p As Point = tree.PointToScreen(New Point(node.Bounds.X + node.Bounds.Width \ 2, node.Bounds.Y + node.Bounds.Height \ 2))
+        AppTests.Xdotool("mousemove " & p.X & " " & p.Y & " click --repeat 2 --delay 100 1")
+        Return node
+    End Function
+
     Public Sub FolderViewerListsMakesAFolderAndPutsItIntoUploadFolder()
-        ServerFolder("listed")
         Dim ssh As New Tamir.SharpSsh.SshStream("127.0.0.1", User, Password)
-        ssh.Write("rm -rf New_Folder")
+        ssh.Write("chmod -f 700 locked; rm -rf listed locked New_Folder && mkdir -p listed/sub locked && chmod 000 locked")
         Dim up = OpenUploadForm()
+        Settings.host = "127.0.0.2"
+        Forms.folders = Nothing
+        Try
+            WhenShown("folders") =
+                Sub(f)
+                    Dim deadline As Date = Now.AddSeconds(3)
+                    WaitFor("a while", Function() Now > deadline)
+                    f.Close()
+                End Sub
+            up.Button8.PerformClick()
+            Check(Shown.Count = 1, "an unreachable server's reason shown once: " & String.Join(" | ", Shown))
+        Finally
+            Settings.host = "127.0.0.1"
+            Forms.folders = Nothing
+        End Try
         WhenShown("folders") =
             Sub(f)
                 Dim viewer = CType(f, Global.Ralsanex.folders)
                 WaitFor("the server folders", Function() viewer.tree.Nodes.Count > 0 AndAlso viewer.tree.Nodes(0).Nodes.Cast(Of TreeNode).Any(Function(n) n.Text = "listed"))
+                DoubleClick(viewer.tree, "locked")
+                WaitForDialog("Permission denied")
+                Dim listed As TreeNode = DoubleClick(viewer.tree, "listed")
+                WaitFor("a folder listed after one that could not be", Function() listed.Nodes.Count = 1 AndAlso listed.Nodes(0).Text = "sub")
+                viewer.tree.SelectedNode = viewer.tree.Nodes(0)
                 Answers.Enqueue("New  Folder")
                 viewer.Button2.PerformClick()
                 WaitFor("the new folder", Function() viewer.tree.SelectedNode IsNot Nothing AndAlso viewer.tree.SelectedNode.Text = "New_Folder")
@@ -115,6 +155,15 @@ Public Module UploadTests
         up.grid.CurrentCell = up.grid(0, 1)
         up.Button14.PerformClick()
         Check(up.grid(7, 1).Value = -1 AndAlso up.grid(3, 1).Value = "--No tag--", "the second track untagged")
+        up.grid.CurrentCell = up.grid(0, 0)
+        up.Button7.PerformClick()
+        up.Button6.PerformClick()
+        Check(CStr(up.grid(7, 0).Value) = "1" AndAlso up.grid(7, 1).Value = -1 AndAlso up.grid(1, 1).Value = "two.flac", "the ref nos moved down and up with their tracks")
+        SetFieldOf(up, "host", "127.0.0.2")
+        up.uploadnow.PerformClick()
+        WaitForDialog("An error occured while trying to connect to the server.")
+        SetFieldOf(up, "host", "127.0.0.1")
+        Check(Not up.bg.IsBusy AndAlso up.Button4.Text = "Up&load Track(s)" AndAlso up.grid.RowCount = 2, "no upload without a connection")
         Answers.Enqueue(MsgBoxResult.Yes)
         up.uploadnow.PerformClick()
         WaitForDialog("File(s) successfully uploaded in the server!")
@@ -170,6 +219,7 @@ Public Module UploadTests
         up.Button14.PerformClick()
         up.grid.CurrentCell = up.grid(0, 1)
         Answers.Enqueue("Alapana")
+        Answers.Enqueue(MsgBoxResult.Yes)
         up.Button15.PerformClick()
         Check(up.grid(1, 1).Value = "03-Alapana.ogg", "the new name with the old extension")
         Answers.Enqueue(MsgBoxResult.No)

@@ -158,6 +158,24 @@ Namespace My
                 Me("dbfile") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public ReadOnly Property dbuser() As String
+            Get
+                Return CType(Me("dbuser"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public ReadOnly Property dbpassword() As String
+            Get
+                Return CType(Me("dbpassword"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
