@@ -42,7 +42,7 @@ Public Class browser
     ''' <summary>
     ''' The login form is only hidden, so closing this form ends the whole application.
     ''' </summary>
-    Private Sub Form2_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub browser_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         End
     End Sub
 
@@ -50,7 +50,7 @@ Public Class browser
         My.Settings.currentform = "br"
     End Sub
 
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub browser_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         login.Hide()
         Me.BringToFront()
         waitform.msg = False

@@ -17,7 +17,7 @@ Public Class folders
     Dim i As Integer = 0
     Dim illegalfilename As String = "[\:""*?<>|\r\n\s]+"
 
-    Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub folders_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         tmr.Enabled = True
         dirs = New ArrayList()
         sftp = New Sftp(host, usr, pwd)

@@ -34,7 +34,7 @@ Public Class login
         End If
     End Sub
 
-    Private Sub LoginForm1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub login_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PasswordTextBox.PasswordChar = "●"c
         If My.Settings.username <> "" Then
             UsernameTextBox.Text = My.Settings.username
@@ -75,7 +75,7 @@ Public Class login
         PasswordTextBox.Enabled = opt
     End Sub
 
-    Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bg.DoWork
+    Private Sub bg_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bg.DoWork
         If bg.CancellationPending Then
             e.Cancel = True
         End If
@@ -124,7 +124,7 @@ Public Class login
         bg.ReportProgress(100)
     End Sub
 
-    Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bg.ProgressChanged
+    Private Sub bg_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bg.ProgressChanged
         If e.ProgressPercentage = -1 Then
             MsgBox("Unable to login!" & Chr(13) & "Please try again.", MsgBoxStyle.Critical)
             enablecontrols(True)

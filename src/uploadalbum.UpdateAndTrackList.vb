@@ -379,7 +379,7 @@ Partial Public Class uploadalbum
         TextBox4.Text = ""
     End Sub
 
-    Private Sub Form1_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub uploadalbum_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' In edit mode the loaded album values stay in place.
         If startedit = False Then
             Call resetfields()
@@ -389,7 +389,7 @@ Partial Public Class uploadalbum
     ''' <summary>
     ''' Every run works on grid row 0, the head of the upload queue.
     ''' </summary>
-    Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bg.DoWork
+    Private Sub bg_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bg.DoWork
         Dim arg As ArrayList = e.Argument
         Dim fn As String
         Dim qstring As String

@@ -50,7 +50,7 @@ Partial Public Class uploadalbum
     ''' file is stored and the database entry is being made, and any other negative value means an
     ''' error.
     ''' </summary>
-    Private Sub BackgroundWorker1_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs) Handles bg.ProgressChanged
+    Private Sub bg_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs) Handles bg.ProgressChanged
         Select Case curract
             Case "sftp"
                 If e.ProgressPercentage >= 0 Then
@@ -73,7 +73,7 @@ Partial Public Class uploadalbum
     ''' <summary>
     ''' Uploads run as a chain of worker runs, one track per run.
     ''' </summary>
-    Private Sub BackgroundWorker1_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bg.RunWorkerCompleted
+    Private Sub bg_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bg.RunWorkerCompleted
         Select Case curract
             Case "sftp"
                 ' An aborted run gives the button back for a resume.

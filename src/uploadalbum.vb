@@ -57,7 +57,7 @@ Partial Public Class uploadalbum
     ''' End stops the whole process. The browser form is only hidden, so it would otherwise keep the
     ''' application alive.
     ''' </summary>
-    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub uploadalbum_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         End
     End Sub
 
@@ -65,7 +65,7 @@ Partial Public Class uploadalbum
         My.Settings.currentform = "up"
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub uploadalbum_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.BringToFront()
 
@@ -383,7 +383,7 @@ Partial Public Class uploadalbum
     ''' <summary>
     ''' cc starts at 0, so a change that lands on index 0 first time is ignored.
     ''' </summary>
-    Private Sub ComboBox11_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox11.SelectedIndexChanged
+    Private Sub ComboBox11_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox11.SelectedIndexChanged
         ' SelectedIndexChanged fires on every change, including the ones made in code. Comparing with the
         ' last handled index skips reloading when the selection has not moved.
         If ComboBox11.SelectedIndex = cc Then Exit Sub
@@ -402,7 +402,7 @@ Partial Public Class uploadalbum
     End Sub
 
     Dim cr As Integer
-    Private Sub ComboBox12_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox12.SelectedIndexChanged
+    Private Sub ComboBox12_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox12.SelectedIndexChanged
 
         If ComboBox12.SelectedIndex = cr Then Exit Sub
 
