@@ -9,7 +9,7 @@ Public Class Scheduler
         ListBox1.Items.Clear()
         Dim queue As String = Environment.CurrentDirectory & "\" & My.Settings.username & "-scheduler"
         If IO.File.Exists(queue) Then
-            For Each line As String In IO.File.ReadAllText(queue).Split(Chr(13))
+            For Each line As String In IO.File.ReadAllText(queue).Split(ControlChars.Cr)
                 If Trim(line) <> "" Then ListBox1.Items.Add(Trim(line))
             Next
         End If

@@ -314,7 +314,7 @@ Public Class browser
                     ' are still deleted when listing or removing files fails.
                     bg.ReportProgress(50)
                 Catch ex As Tamir.SharpSsh.jsch.JSchException
-                    MsgBox("Unable to delete the files/folder!" & Chr(13) & "Please try again later or contact server administrator" & Chr(13) & ex.Message, MsgBoxStyle.Critical)
+                    MsgBox("Unable to delete the files/folder!" & vbCr & "Please try again later or contact server administrator" & vbCr & ex.Message, MsgBoxStyle.Critical)
                     err = True
                     Exit Sub
                 End Try
@@ -351,7 +351,7 @@ Public Class browser
                 conn.Close()
                 bg.ReportProgress(100)
             Catch ex As MySqlException
-                MsgBox("Unable to delete the database entries!" & Chr(13) & "Please try again later or contact server administrator" & Chr(13) & ex.Message, MsgBoxStyle.Critical)
+                MsgBox("Unable to delete the database entries!" & vbCr & "Please try again later or contact server administrator" & vbCr & ex.Message, MsgBoxStyle.Critical)
                 conn.Close()
                 Invoke(Sub() ProgressBar1.Value = 0)
                 err = True

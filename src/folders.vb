@@ -81,7 +81,7 @@ Public Class folders
     End Function
 
     Private Sub tree_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tree.KeyDown
-        If e.KeyData = 13 Then
+        If e.KeyData = Keys.Enter Then
 
             ' A path is recorded once listed, so pressing Enter again does not add duplicate
             ' children; one whose listing failed can be listed again.

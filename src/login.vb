@@ -126,11 +126,11 @@ Public Class login
 
     Private Sub bg_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bg.ProgressChanged
         If e.ProgressPercentage = -1 Then
-            MsgBox("Unable to login!" & Chr(13) & "Please try again.", MsgBoxStyle.Critical)
+            MsgBox("Unable to login!" & vbCr & "Please try again.", MsgBoxStyle.Critical)
             enablecontrols(True)
         End If
         If e.ProgressPercentage = -2 Then
-            MsgBox("An error occured while trying to connect. Please try again." & Chr(13) & "Reason:" & errtext, MsgBoxStyle.Critical)
+            MsgBox("An error occured while trying to connect. Please try again." & vbCr & "Reason:" & errtext, MsgBoxStyle.Critical)
             enablecontrols(True)
             ProgressBar1.Style = ProgressBarStyle.Blocks
             UsernameTextBox.Focus()

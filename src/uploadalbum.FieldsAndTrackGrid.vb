@@ -35,7 +35,7 @@ Partial Public Class uploadalbum
         If Trim(ComboBox1.SelectedItem) <> "" And ComboBox1.SelectedIndex > 0 Then
             datalist(0) = Trim(ComboBox1.SelectedItem)
         Else
-            MsgBox("Please select the Concert Type. It is mandatory.", 48)
+            MsgBox("Please select the Concert Type. It is mandatory.", MsgBoxStyle.Exclamation)
             Me.Refresh()
             returnval = "False"
             Return returnval
@@ -43,7 +43,7 @@ Partial Public Class uploadalbum
         If Trim(ComboBox2.SelectedItem) <> "" And ComboBox2.SelectedIndex > 0 Then
             datalist(1) = Trim(ComboBox2.SelectedItem)
         Else
-            MsgBox("Please select the Concert Category. It is mandatory.", 48)
+            MsgBox("Please select the Concert Category. It is mandatory.", MsgBoxStyle.Exclamation)
             Me.Refresh()
             returnval = "False"
             Return returnval
@@ -81,13 +81,13 @@ Partial Public Class uploadalbum
                 datalist(5) = Trim(ComboBox3.SelectedItem)
             End If
         Else
-            MsgBox("Please select the Main Artist 1. It is mandatory.", 48)
+            MsgBox("Please select the Main Artist 1. It is mandatory.", MsgBoxStyle.Exclamation)
             Me.Refresh()
             returnval = "False"
             Return returnval
         End If
         If Trim(TextBox4.Text) = "" Then
-            MsgBox("Please select the folder in which you want to upload. It is mandatory.", 48)
+            MsgBox("Please select the folder in which you want to upload. It is mandatory.", MsgBoxStyle.Exclamation)
             Me.Refresh()
             returnval = "False"
             Return returnval
@@ -328,7 +328,7 @@ Partial Public Class uploadalbum
             Dim target As Integer
             file = grid.Item(6, grid.CurrentRow.Index).Value
             If file = "server" Then
-                If MsgBox(grid.Item(2, grid.CurrentRow.Index).Value & " already exist in the server." & Chr(13) & "Are you sure you want to delete it?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                If MsgBox(grid.Item(2, grid.CurrentRow.Index).Value & " already exist in the server." & vbCr & "Are you sure you want to delete it?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     Dim deletedname As Object = grid.Item(2, grid.CurrentRow.Index).Value
                     status.Text = "The selected file '" & grid.Item(2, grid.CurrentRow.Index).Value & "' is being deleted. Please wait... Application may become non-responsive..."
                     Me.Refresh()

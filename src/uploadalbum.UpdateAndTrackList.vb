@@ -434,7 +434,7 @@ Partial Public Class uploadalbum
                 Else
                     ' One queue line per track: concert id, track number, source, target, ref no,
                     ' ended by a carriage return.
-                    qstring = conid & "," & grid(0, 0).Value & "," & fromfile & "," & tofile & "," & grid(7, 0).Value & Chr(13)
+                    qstring = conid & "," & grid(0, 0).Value & "," & fromfile & "," & tofile & "," & grid(7, 0).Value & vbCr
                     IO.File.AppendAllText(Environment.CurrentDirectory & "\" & My.Settings.username & "-scheduler", qstring)
                     e.Result = True
                 End If

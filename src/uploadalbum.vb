@@ -277,52 +277,52 @@ Partial Public Class uploadalbum
 
     Private Sub ComboBox2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox2.GotFocus
         ' The populated flags make each combo load once per form. If the file read throws, the
-        ' flag stays 0 and the next focus retries.
-        If populated(1) = 0 Then populate("CONCERT_CATEGORY", CType(sender, ComboBox))
-        populated(1) = 1
+        ' flag stays False and the next focus retries.
+        If populated(1) = False Then populate("CONCERT_CATEGORY", CType(sender, ComboBox))
+        populated(1) = True
     End Sub
 
     Private Sub ComboBox3_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox3.GotFocus
-        If populated(2) = 0 Then
+        If populated(2) = False Then
             ' Both artist files feed the same combo. A name present in both files shows twice.
             populate("MAIN_ARTIST1", CType(sender, ComboBox))
             populate("MAIN_ARTIST2", CType(sender, ComboBox))
         End If
 
-        populated(2) = 1
+        populated(2) = True
     End Sub
 
     Private Sub ComboBox4_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox4.GotFocus
-        If populated(3) = 0 Then
+        If populated(3) = False Then
             populate("MAIN_ARTIST1", CType(sender, ComboBox))
             populate("MAIN_ARTIST2", CType(sender, ComboBox))
         End If
-        populated(3) = 1
+        populated(3) = True
     End Sub
 
     Private Sub ComboBox5_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox5.GotFocus
-        If populated(4) = 0 Then populate("VIOLIN", CType(sender, ComboBox))
-        populated(4) = 1
+        If populated(4) = False Then populate("VIOLIN", CType(sender, ComboBox))
+        populated(4) = True
     End Sub
 
     Private Sub ComboBox6_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox6.GotFocus
-        If populated(5) = 0 Then populate("MRUDANGAM", CType(sender, ComboBox))
-        populated(5) = 1
+        If populated(5) = False Then populate("MRUDANGAM", CType(sender, ComboBox))
+        populated(5) = True
     End Sub
 
     Private Sub ComboBox7_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox7.GotFocus
-        If populated(6) = 0 Then populate("GHATAM", CType(sender, ComboBox))
-        populated(6) = 1
+        If populated(6) = False Then populate("GHATAM", CType(sender, ComboBox))
+        populated(6) = True
     End Sub
 
     Private Sub ComboBox8_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox8.GotFocus
-        If populated(7) = 0 Then populate("KANJIRA", CType(sender, ComboBox))
-        populated(7) = 1
+        If populated(7) = False Then populate("KANJIRA", CType(sender, ComboBox))
+        populated(7) = True
     End Sub
 
     Private Sub ComboBox9_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox9.GotFocus
-        If populated(8) = 0 Then populate("MORSING", CType(sender, ComboBox))
-        populated(8) = 1
+        If populated(8) = False Then populate("MORSING", CType(sender, ComboBox))
+        populated(8) = True
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click

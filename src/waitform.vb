@@ -44,7 +44,7 @@ Public Class waitform
 
     Private Sub bg_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bg.RunWorkerCompleted
         If e.Error IsNot Nothing Then
-            MsgBox("Unable to update the local database." & Chr(13) & "Reason: " & e.Error.Message, MsgBoxStyle.Critical)
+            MsgBox("Unable to update the local database." & vbCr & "Reason: " & e.Error.Message, MsgBoxStyle.Critical)
         ElseIf msg Then
             MsgBox("Local database updated successfully.", MsgBoxStyle.Information)
         End If
