@@ -15,7 +15,6 @@ Public Class browser
     Public uploader As String
     Public fullname As String
 
-    Dim proc As New Process
     Dim concnt As Integer
     Dim cnt As Integer
     ''' <summary>
@@ -109,10 +108,10 @@ Public Class browser
             ' split done in bg_DoWork.
             Dim url As String = grid.Item(6, e.RowIndex).Value & grid.Item(5, e.RowIndex).Value
             Try
-                proc.Start(url)
+                Process.Start(url)
             Catch ex As System.ComponentModel.Win32Exception
                 ' Where shell execute cannot open an address (Mono), the desktop's opener gets it.
-                proc.Start("xdg-open", url)
+                Process.Start("xdg-open", url)
             End Try
         End If
     End Sub

@@ -131,7 +131,6 @@ Partial Public Class uploadalbum
     End Function
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
-        Dim max As Integer = 0
         Dim msave As Object
         msave = savedata()
         If msave IsNot Nothing AndAlso msave <> "False" Then
@@ -149,7 +148,7 @@ Partial Public Class uploadalbum
             reader.Read()
             If Not IsDBNull(reader(0)) Then nextid = CStr(reader(0)).Substring(1)
             reader.Close()
-            conid = cidprefix(ComboBox1.SelectedItem) & "" & (nextid + 1).ToString().PadLeft(4, "0")
+            conid = cidprefix(ComboBox1.SelectedItem) & (nextid + 1).ToString().PadLeft(4, "0")
             Label16.Text = "Concert ID: " & conid
             dbconn(0)
             Dim urlx As String

@@ -33,7 +33,6 @@ Partial Public Class uploadalbum
         Me.Label16.Text = "Concert ID: " & concertid
 
         Dim i As Integer
-        Dim query As String
 
         dbconn(1)
 
@@ -53,11 +52,9 @@ Partial Public Class uploadalbum
         If editslno.Count > 0 Then editslno.Clear()
 
         While reader.Read
-            query = ""
             For i = 0 To reader.FieldCount - 1
                 ' CStr on a NULL column throws, so every column of the row must be non-null.
                 vals.Add(CStr(reader(i)))
-                query += i & ". " & reader(i) & Microsoft.VisualBasic.vbCr
             Next
         End While
 
@@ -156,8 +153,7 @@ Partial Public Class uploadalbum
 
         Dim mailtext As String
 
-        mailtext = ""
-        mailtext = "Dear Rasikas," & Microsoft.VisualBasic.vbCrLf
+        mailtext = "Dear Rasikas," & vbCrLf
 
         mailtext += "I have uploaded a " & ComboBox1.Text & " - " & ComboBox2.Text & " concert." & vbCrLf & vbCrLf
         ' Drops the first two characters of basedir, the "./" prefix form that edit writes into
@@ -182,13 +178,13 @@ Partial Public Class uploadalbum
         If Trim(TextBox3.Text) <> "" Then mailtext = mailtext + "Others: " & Trim(TextBox3.Text) & vbCrLf
         If Trim(TextBox2.Text) <> "" Then mailtext = mailtext + "Description: " & Trim(TextBox2.Text) & vbCrLf
 
-        mailtext += Microsoft.VisualBasic.vbCrLf & "Track list:" & vbCrLf
+        mailtext += vbCrLf & "Track list:" & vbCrLf
 
-        For i As Integer = 0 To grid.RowCount - 1 Step 1
+        For i As Integer = 0 To grid.RowCount - 1
             ' One track with a blank column 7 stops the whole message, and no dialog is shown.
             If Trim(grid.Item(7, i).Value) = "" Then MsgBox("You have not set the details for all the tracks in the list. Please set the details.", MsgBoxStyle.Exclamation) : Exit Sub
             ' Columns 0, 3, 4 and 5 give the number, title line, ragam and composer of each track.
-            mailtext += grid.Item(0, i).Value & ". " & grid.Item(3, i).Value & vbCr & vbLf & "Ragam: " & grid.Item(4, i).Value & ", Composer: " & grid.Item(5, i).Value & vbCr & vbLf
+            mailtext += grid.Item(0, i).Value & ". " & grid.Item(3, i).Value & vbCrLf & "Ragam: " & grid.Item(4, i).Value & ", Composer: " & grid.Item(5, i).Value & vbCrLf
         Next
 
         mailtext = mailtext & vbCrLf & "Regards," & vbCrLf & fullname

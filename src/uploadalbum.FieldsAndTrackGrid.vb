@@ -37,16 +37,14 @@ Partial Public Class uploadalbum
         Else
             MsgBox("Please select the Concert Type. It is mandatory.", MsgBoxStyle.Exclamation)
             Me.Refresh()
-            returnval = "False"
-            Return returnval
+            Return "False"
         End If
         If Trim(ComboBox2.SelectedItem) <> "" And ComboBox2.SelectedIndex > 0 Then
             datalist(1) = Trim(ComboBox2.SelectedItem)
         Else
             MsgBox("Please select the Concert Category. It is mandatory.", MsgBoxStyle.Exclamation)
             Me.Refresh()
-            returnval = "False"
-            Return returnval
+            Return "False"
         End If
         If Trim(TextBox1.Text) <> "" Then
             datalist(2) = Trim(TextBox1.Text)
@@ -83,14 +81,12 @@ Partial Public Class uploadalbum
         Else
             MsgBox("Please select the Main Artist 1. It is mandatory.", MsgBoxStyle.Exclamation)
             Me.Refresh()
-            returnval = "False"
-            Return returnval
+            Return "False"
         End If
         If Trim(TextBox4.Text) = "" Then
             MsgBox("Please select the folder in which you want to upload. It is mandatory.", MsgBoxStyle.Exclamation)
             Me.Refresh()
-            returnval = "False"
-            Return returnval
+            Return "False"
         End If
         If Trim(ComboBox4.SelectedItem) <> "" And ComboBox4.SelectedIndex > 0 Then
             If ComboBox4.SelectedIndex = 1 Then

@@ -6,7 +6,6 @@ Partial Public Class uploadalbum
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         Dim modlist As New ArrayList
         Dim modstring As New ArrayList
-        Dim warnng As Boolean = False
         If warning = True Then
             artistwarning()
         End If
@@ -160,7 +159,6 @@ Partial Public Class uploadalbum
         End If
         Dim sstring As String = ""
         Dim odetail As String = ""
-        Dim flag As Boolean = False
         For i As Integer = 0 To modstring.Count - 1
             ' Each entry has the form "`COL`='value'"; the cut at the first "='" keeps only the
             ' column and binds a parameter, e.g. "`VENUE`='Hall'" becomes "`VENUE`=@p0".
@@ -262,8 +260,6 @@ Partial Public Class uploadalbum
         cmd.Parameters.AddWithValue("@cid", cid)
         cmd.Parameters.AddWithValue("@uploader", uploader)
 
-        Dim tempstr As String = ""
-        Dim tracknums As Integer = 1
         Call dbconn(1)
         Try
             reader = cmd.ExecuteReader
@@ -305,7 +301,7 @@ Partial Public Class uploadalbum
         Next
         If editrefno.Count > 0 Then
             Call dbconn(1)
-            Dim prevtrack As Integer = 0, prevpiece As String = "", l As Integer = 0
+            Dim l As Integer = 0
             For Each refnos As Integer In editrefno
                 ' Only slots that matched a database track are looked up; the row index travels
                 ' with the ref no as "index|refno", e.g. "2|57".
@@ -327,7 +323,7 @@ Partial Public Class uploadalbum
                 grid.Rows.Add(flist.Count)
                 For Each p As String In flist
                     grid(0, k).Value = CStr(k + 1).PadLeft(2, "0")
-                    grid(2, k).Value = CStr(p)
+                    grid(2, k).Value = p
                     grid(6, k).Value = "server"
                     grid(1, k).Value = "--File exists (untagged)--"
                     k += 1

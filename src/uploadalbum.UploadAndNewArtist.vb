@@ -212,12 +212,11 @@ Partial Public Class uploadalbum
         Dim c As Integer
         c = grid.CurrentRow.Index
         Dim newn As String
-        Dim nda As String
+        Dim pattern As String
         If grid.Item(7, c).Value < 0 Or CStr(grid.Item(7, c).Value) = "" Then
-            newn = ""
-            nda = "[\:""*?<>|\r\n\s]+|^[0-9]+-"
+            pattern = "[\:""*?<>|\r\n\s]+|^[0-9]+-"
             newn = InputBox("Specify a new name for the file (without extension).")
-            newn = Regex.Replace(newn, nda, "_")
+            newn = Regex.Replace(newn, pattern, "_")
             ' Cancel gives an empty name, which renames nothing.
             If newn <> "" AndAlso MsgBox("Are you sure you want to rename " & grid.Item(2, c).Value & " to " & newn & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 ' A track not yet uploaded only changes its target name in column 1. A file
@@ -271,7 +270,7 @@ Partial Public Class uploadalbum
             ' Only an upload that started can be aborted.
             If bg.IsBusy Then Button4.Text = "&Abort Upload"
         Else
-            Dim result As New MsgBoxResult
+            Dim result As MsgBoxResult
             result = MsgBox("Do you want to cancel uploading? You can resume later from the current track you are uploading.", vbQuestion + MsgBoxStyle.YesNo)
             Refresh()
             If result = MsgBoxResult.Yes Then
@@ -295,11 +294,11 @@ Partial Public Class uploadalbum
     Function newartist(ByVal artist As String, ByRef combo As ComboBox)
         Dim name As String
         name = InputBox("Enter the name for the " & artist & ". Press Cancel to make no changes.")
-        Dim nda As String
-        nda = "[\\/:""*?<>|\r\n_,.-]"
-        name = Regex.Replace(name, nda, "")
-        nda = "\s+"
-        name = Regex.Replace(name, nda, " ")
+        Dim pattern As String
+        pattern = "[\\/:""*?<>|\r\n_,.-]"
+        name = Regex.Replace(name, pattern, "")
+        pattern = "\s+"
+        name = Regex.Replace(name, pattern, " ")
         Dim j As Integer
         For j = 0 To combo.Items.Count - 1
             If String.CompareOrdinal(CStr(combo.Items(j)), name) = 0 And String.Compare(CStr(combo.Items(j)), name, True) = 0 Then

@@ -332,7 +332,7 @@ Partial Public Class uploadalbum
         ofd.Multiselect = True
 
         Dim containsokfiles As Boolean = True
-        Dim ans, c As String
+        Dim c As String
         Dim ac() As String
 
         If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -351,7 +351,6 @@ Partial Public Class uploadalbum
                     ' Numbering follows the row count, so files added later continue after the
                     ' existing rows.
                     grid.Item(0, rowind).Value = CStr(rowind + 1).PadLeft(2, "0")
-                    rowind += 1
 
                 Else
                     MsgBox("The file " & System.IO.Path.GetFileName(file) & " is not an acceptable file type", vbCritical)
