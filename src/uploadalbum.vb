@@ -1,5 +1,3 @@
-#Region "Imported namespaces and assemblies"
-
 Imports System.IO
 Imports System.Environment
 Imports Tamir.SharpSsh
@@ -9,10 +7,6 @@ Imports System.Threading
 Imports System.Net.NetworkInformation
 Imports System.Security.Cryptography
 Imports System.Diagnostics.Process
-
-#End Region
-
-#Region "Utility functions"
 
 Partial Public Class uploadalbum
     Inherits System.Windows.Forms.Form
@@ -427,5 +421,3 @@ Partial Public Class uploadalbum
     End Sub
 
 End Class
-
-#End Region
