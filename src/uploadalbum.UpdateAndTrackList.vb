@@ -419,6 +419,14 @@ Partial Public Class uploadalbum
                 ' False uploads now; True only queues the job in this user's scheduler file.
                 If arg(2) = False Then
                     Call upload(arg(1), fromfile, tofile)
+                    ' A transfer that Abort cut ends the run cancelled, so the track stays first and
+                    ' the resume sends it again.
+                    If abort = True Then
+                        e.Cancel = True
+                        abort = False
+                        MsgBox("Upload aborted! Please click on 'Upload Track(s)' button to resume.", MsgBoxStyle.Exclamation)
+                        Exit Sub
+                    End If
                     bg.ReportProgress(-1)
                     ' A tagged track also needs its database entry, and that result becomes the
                     ' run's result; an untagged upload counts as done.

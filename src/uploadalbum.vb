@@ -364,6 +364,10 @@ Partial Public Class uploadalbum
 
             status.Text = "Songs data Loaded."
             Panel1.Enabled = True
+            ComboBox11.Enabled = True
+            ComboBox12.Enabled = True
+            ComboBox13.Enabled = True
+            Button5.Enabled = True
             Panel2.Enabled = True
             grid.Enabled = True
             Me.Refresh()

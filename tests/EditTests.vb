@@ -91,6 +91,18 @@ Public Module EditTests
         WaitForDialog("Do you wish to Refresh the selected track")
         Check(File.Exists(folder & "/03-Vatapi Ganapatim-Hamsadhwani-Muthuswami Dikshitar.flac") AndAlso Not File.Exists(folder & "/03-two.flac"), "the file renamed on the server")
         Check(Sql("SELECT REF_NO FROM tracks WHERE CONCERT_ID = 'C0005' AND TRACK_NO = 3") = 4, "the track row of the chosen krithi")
+        ' A track added after the re-tag is tagged as in a new concert and sent with its row.
+        UploadTests.PickTracks(up, New Dictionary(Of String, Integer) From {{"four.mp3", 1000}})
+        up.grid.CurrentCell = up.grid(0, 3)
+        Check(up.ComboBox11.Enabled AndAlso up.ComboBox12.Enabled AndAlso up.ComboBox13.Enabled AndAlso up.Button5.Enabled, "the lists and Set open for the new track")
+        up.ComboBox11.SelectedItem = "Thyagaraja"
+        up.ComboBox12.SelectedItem = "Kalyani"
+        up.ComboBox13.SelectedItem = "Nidhi Chala Sukhama"
+        up.Button5.PerformClick()
+        Answers.Enqueue(MsgBoxResult.Yes)
+        up.uploadnow.PerformClick()
+        WaitForDialog("File(s) successfully uploaded in the server!")
+        Check(File.Exists(folder & "/04-Nidhi Chala Sukhama-Kalyani-Thyagaraja.mp3") AndAlso Sql("SELECT COUNT(*) FROM tracks WHERE CONCERT_ID = 'C0005' AND TRACK_NO = 4") = 1, "the new track sent under its tags, with one track row")
     End Sub
 
     Public Sub RenameAndRemoveWorkOnServerFiles()

@@ -193,7 +193,7 @@ Public Module UploadTests
     ''' <summary>
     ''' Makes the local files and picks them in the file dialog of Add Track(s).
     ''' </summary>
-    Private Sub PickTracks(ByVal up As Global.Ralsanex.uploadalbum, ByVal sizes As Dictionary(Of String, Integer))
+    Friend Sub PickTracks(ByVal up As Global.Ralsanex.uploadalbum, ByVal sizes As Dictionary(Of String, Integer))
         Dim local As String = Path.Combine(Path.GetTempPath(), "ralsanex-tracks")
         Directory.CreateDirectory(local)
         For Each track In sizes
@@ -229,18 +229,21 @@ Public Module UploadTests
     End Sub
 
     Public Sub AbortStopsTheUploadAfterAConfirmation()
-        Dim up = AddTracks("abort_test", New Dictionary(Of String, Integer) From {{"big.mp3", 60000000}, {"small.mp3", 1000}})
+        Dim up = AddTracks("abort_test", New Dictionary(Of String, Integer) From {{"big.mp3", 60000000}})
         up.grid.CurrentCell = up.grid(0, 0)
-        up.Button14.PerformClick()
         up.Button14.PerformClick()
         up.uploadnow.PerformClick()
         Answers.Enqueue(MsgBoxResult.Yes)
         up.uploadnow.PerformClick()
         WaitForDialog("Upload aborted!")
         WaitFor("the upload to stop", Function() Not up.bg.IsBusy)
-        Check(Not File.Exists(home & "/abort_test/02-small.mp3"), "the next track not uploaded")
-        Check(New FileInfo(home & "/abort_test/01-big.mp3").Length < 60000000, "the big track stopped")
-        Check(up.Button4.Text = "Up&load Track(s)", "the button ready to resume")
+        Check(New FileInfo(home & "/abort_test/01-big.mp3").Length < 60000001, "the big track stopped")
+        Check(up.Button4.Text = "Up&load Track(s)" AndAlso up.grid.RowCount = 1 AndAlso Not Shown.Any(Function(s) s.Contains("successfully uploaded")), "the cut track kept to resume")
+        ' The resume sends the cut track again, whole.
+        Answers.Enqueue(MsgBoxResult.Yes)
+        up.uploadnow.PerformClick()
+        WaitForDialog("File(s) successfully uploaded in the server!")
+        Check(New FileInfo(home & "/abort_test/01-big.mp3").Length = 60000001 AndAlso Shown.Where(Function(s) s.Contains("Upload aborted!")).Count() = 1, "the whole track on the server")
     End Sub
 
     Public Sub ScheduleUploadAndViewSchedulerSayWorkInProgress()
